@@ -142,7 +142,7 @@ Public Class ALDETOR_Constanten
         If Err.Number <> 0 Then
             MsgBox("Er is een fout opgetreden:" & Chr(13) & Chr(10) & "Error nummer: " & CStr(Err.Number) & Chr(13) & Chr(10) & "Error beschrijving: " & Err.Description, MsgBoxStyle.Critical)
         Else
-            MsgBox("File " & destFile & " gesaved..." & Chr(13) & Chr(10) & "Aantal records: " & Dset.Item("CConstanten").Rows.Count)
+            MsgBox("File " & destFile & " gesaved..." & Chr(13) & Chr(10) & "Aantal records: " & Dset.Tables("CConstanten").Rows.Count)
         End If
 
         Dset = Nothing
@@ -162,7 +162,7 @@ Public Class ALDETOR_Constanten
         Dset.Ds.ReadXml(destFile)
 
         ' An empty file leaves CConstanten untouched.
-        If Dset.Item(0).Rows.Count > 0 Then
+        If Dset.Tables(0).Rows.Count > 0 Then
 
             ' All existing settings are deleted before the file rows are inserted. These are
             ' separate statements, so a failing Update leaves only the rows inserted so far.
@@ -173,13 +173,13 @@ Public Class ALDETOR_Constanten
             da.MissingSchemaAction = MissingSchemaAction.AddWithKey
             ' Rows read from XML are in the Added state, so Update sends an INSERT for each one
             ' through the command builder.
-            da.Update(Dset.Ds, Dset.Item(0).TableName)
+            da.Update(Dset.Ds, Dset.Tables(0).TableName)
         End If
 
         If Err.Number <> 0 Then
             MsgBox("Er is een fout opgetreden:" & Chr(13) & Chr(10) & "Error nummer: " & CStr(Err.Number) & Chr(13) & Chr(10) & "Error beschrijving: " & Err.Description, MsgBoxStyle.Critical)
         Else
-            MsgBox("File " & destFile & " gesaved..." & Chr(13) & Chr(10) & "Aantal records: " & Dset.Item("CConstanten").Rows.Count)
+            MsgBox("File " & destFile & " gesaved..." & Chr(13) & Chr(10) & "Aantal records: " & Dset.Tables("CConstanten").Rows.Count)
         End If
     End Sub
 
