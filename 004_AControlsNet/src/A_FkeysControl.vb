@@ -26,6 +26,18 @@ Public Class A_FkeysControl
         F10 = 512
         F11 = 1024
         F12 = 2048
+        F3Einde = F3
+        F4_BEINDIG = F4
+        Close = F4
+        Delete = F5
+        F6Ref = F6
+        Find = F6
+        F8_TOEVOEGEN = F8
+        Add = F8
+        F9Custom1 = F9
+        F9_Store = F9
+        Save = F9
+        F12_ReturnPrevious = F12
     End Enum
 
     Public Sub New()

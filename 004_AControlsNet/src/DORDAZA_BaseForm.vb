@@ -9,6 +9,16 @@ Partial Public Class DORDAZA_BaseForm
         Question = 20
         Warning = 30
         [Error] = 40
+        Normaal_Modus = Ok
+        ItemFound = Ok
+        Filter = Ok
+        Edit = Question
+        Muteerbaar_Modus = Question
+        Message = Question
+        Blue = Question
+        NotFound = Warning
+        Error_Modus = [Error]
+        Red = [Error]
     End Enum
     'private vars
     Dim imgShieldQuestion As Image = My.Resources.ShieldQuestion
