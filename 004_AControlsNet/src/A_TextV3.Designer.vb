@@ -26,7 +26,7 @@ Partial Class A_TextV3
         Me.lblDescription = New System.Windows.Forms.Label()
         Me.pbIcon = New System.Windows.Forms.PictureBox()
         Me.txtInput = New System.Windows.Forms.TextBox()
-        Me.mtbInput = New System.Windows.Forms.MaskedTextBox()
+        Me.mtbInput = New ValidatingMaskedTextBox()
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         CType(Me.pbIcon, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
@@ -82,7 +82,7 @@ Partial Class A_TextV3
     Friend WithEvents lblDescription As System.Windows.Forms.Label
     Friend WithEvents pbIcon As System.Windows.Forms.PictureBox
     Friend WithEvents txtInput As System.Windows.Forms.TextBox
-    Friend WithEvents mtbInput As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents mtbInput As ValidatingMaskedTextBox
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
 
 End Class
