@@ -217,7 +217,7 @@ WelLock:
             ' be evaluated in SQL; the Where below filters them in memory.
             dQuery = From pp In g_DataContext.View_PlanningAfspraak _
                      Where ((pp.vpa_StartTijd.Date = OpDag.Date Or _
-                           DirectCast(pp.vpa_EindTijd, Date).Date = OpDag.Date) Or _
+                           CType(pp.vpa_EindTijd, Date).Date = OpDag.Date) Or _
                            pp.vpa_HerhalingID > 0) And pp.vpa_Filiaalnr = g_Filiaalnr _
                            Order By pp.vpa_StartTijd
 
@@ -227,7 +227,7 @@ WelLock:
         Else
             dQuery = From pp In g_DataContext.View_PlanningAfspraak _
                      Where ((pp.vpa_StartTijd.Date = OpDag.Date Or _
-                           DirectCast(pp.vpa_EindTijd, Date).Date = OpDag.Date)) _
+                           CType(pp.vpa_EindTijd, Date).Date = OpDag.Date)) _
                            And pp.vpa_Filiaalnr = g_Filiaalnr _
                            Order By pp.vpa_StartTijd
 
@@ -257,7 +257,7 @@ WelLock:
         If FetchReoccurring Then
             dQuery = From pp In g_DataContext.View_PlanningAfspraak _
                      Where ((pp.vpa_StartTijd.Date = OpDag.Date Or _
-                           DirectCast(pp.vpa_EindTijd, Date).Date = OpDag.Date) Or _
+                           CType(pp.vpa_EindTijd, Date).Date = OpDag.Date) Or _
                            pp.vpa_HerhalingID > 0) And pp.vpa_Filiaalnr = g_Filiaalnr _
                            And pp.vpa_MonteurID = UserID _
                            Order By pp.vpa_StartTijd
@@ -268,7 +268,7 @@ WelLock:
         Else
             dQuery = From pp In g_DataContext.View_PlanningAfspraak _
                      Where ((pp.vpa_StartTijd.Date = OpDag.Date Or _
-                           DirectCast(pp.vpa_EindTijd, Date).Date = OpDag.Date)) _
+                           CType(pp.vpa_EindTijd, Date).Date = OpDag.Date)) _
                            And pp.vpa_Filiaalnr = g_Filiaalnr _
                            And pp.vpa_MonteurID = UserID _
                            Order By pp.vpa_StartTijd
@@ -294,7 +294,7 @@ WelLock:
             ' date.
             If .vpa_HerhalingID > 0 Then ' Check if it matches day.
                 ' First check, if the start date or end date equals the selected date, then it should be fetched.
-                If .vpa_StartTijd.Date = CheckDate.Date OrElse DirectCast(.vpa_EindTijd, Date).Date = CheckDate.Date Then
+                If .vpa_StartTijd.Date = CheckDate.Date OrElse CType(.vpa_EindTijd, Date).Date = CheckDate.Date Then
                     passed = True
                 Else
                     passed = AppointmentIsReoccurring(.vpa_HerhalingID, CheckDate, .vpa_StartTijd)
@@ -331,13 +331,13 @@ WelLock:
                 ' Bounds are inclusive: an existing appointment ending at 10:00 clashes with a new
                 ' one starting at 10:00.
                 dQuery = From pp In g_DataContext.View_PlanningAfspraak _
-                         Where StartTime >= pp.vpa_StartTijd And StartTime <= DirectCast(pp.vpa_EindTijd, Date) And pp.vpa_Filiaalnr = g_Filiaalnr _
+                         Where StartTime >= pp.vpa_StartTijd And StartTime <= CType(pp.vpa_EindTijd, Date) And pp.vpa_Filiaalnr = g_Filiaalnr _
                          And pp.vpa_MonteurID = UserID And pp.vpa_AfspraakID <> AfspraakID _
                          Order By pp.vpa_StartTijd
 
             Case TimeCheckMode.Check_EndTime ' Eindtijd
                 dQuery = From pp In g_DataContext.View_PlanningAfspraak _
-                         Where EndTime >= pp.vpa_StartTijd And EndTime <= DirectCast(pp.vpa_EindTijd, Date) And pp.vpa_Filiaalnr = g_Filiaalnr _
+                         Where EndTime >= pp.vpa_StartTijd And EndTime <= CType(pp.vpa_EindTijd, Date) And pp.vpa_Filiaalnr = g_Filiaalnr _
                          And pp.vpa_MonteurID = UserID And pp.vpa_AfspraakID <> AfspraakID _
                          Order By pp.vpa_StartTijd
 
@@ -345,9 +345,9 @@ WelLock:
             ' StartTime or EndTime lies within it.
             Case Else ' block
                 dQuery = From pp In g_DataContext.View_PlanningAfspraak _
-                         Where ((StartTime >= pp.vpa_StartTijd And StartTime <= DirectCast(pp.vpa_EindTijd, Date)) _
+                         Where ((StartTime >= pp.vpa_StartTijd And StartTime <= CType(pp.vpa_EindTijd, Date)) _
                                 Or _
-                                (EndTime >= pp.vpa_StartTijd And EndTime <= DirectCast(pp.vpa_EindTijd, Date))) _
+                                (EndTime >= pp.vpa_StartTijd And EndTime <= CType(pp.vpa_EindTijd, Date))) _
                          And pp.vpa_Filiaalnr = g_Filiaalnr _
                          And pp.vpa_MonteurID = UserID And pp.vpa_AfspraakID <> AfspraakID _
                          Order By pp.vpa_StartTijd
@@ -375,7 +375,7 @@ WelLock:
 
                         If ii = Query.Count - 1 Then
                             ' Last appointment
-                            If DirectCast(Query.ElementAtOrDefault(ii).vpa_EindTijd, Date) + (EndTime - StartTime) > StartTime.Date.AddMinutes(1439) Then
+                            If CType(Query.ElementAtOrDefault(ii).vpa_EindTijd, Date) + (EndTime - StartTime) > StartTime.Date.AddMinutes(1439) Then
                                 ' No free time left for this user today
                             Else
                                 SuggestedDate = Query.ElementAtOrDefault(ii).vpa_EindTijd

@@ -42,16 +42,16 @@ Public Class frmSearch
 	End Property
 
 	' Deze property bepaalt in welke richting er gesorteerd wordt
-	Public Property SortDirection() As ComponentModel.ListSortDirection
+	Public Property SortDirection() As System.ComponentModel.ListSortDirection
 		Get
 			If dgvSearchResults.SortOrder = SortOrder.Descending Then
-				Return ComponentModel.ListSortDirection.Descending
+				Return System.ComponentModel.ListSortDirection.Descending
 			Else
-				Return ComponentModel.ListSortDirection.Ascending
+				Return System.ComponentModel.ListSortDirection.Ascending
 			End If
 
 		End Get
-		Set(ByVal value As ComponentModel.ListSortDirection)
+		Set(ByVal value As System.ComponentModel.ListSortDirection)
 
 			If dgvSearchResults.SortedColumn IsNot Nothing Then
 				dgvSearchResults.Sort(dgvSearchResults.SortedColumn, value)
@@ -75,14 +75,14 @@ Public Class frmSearch
 	 ByRef Result As DataRow)
 
 		' Wrapper om aanroep naar volledige routine op te vangen
-		ShowDialog(Table, DisplayFields, New String() {}, DisplayFields, SearchText, Nothing, -1, ComponentModel.ListSortDirection.Ascending, Result)
+		ShowDialog(Table, DisplayFields, New String() {}, DisplayFields, SearchText, Nothing, -1, System.ComponentModel.ListSortDirection.Ascending, Result)
 
 	End Sub
 
 	Public Overloads Sub ShowDialog(ByVal Table As String, _
 	 ByVal DisplayFields() As String, ByVal SearchFields() As String, _
 	 ByVal SearchText As String, ByVal FixedWhereFields() As String, _
-	 ByVal SortColumnIndex As Integer, ByVal SortDirection As ComponentModel.ListSortDirection, _
+	 ByVal SortColumnIndex As Integer, ByVal SortDirection As System.ComponentModel.ListSortDirection, _
 	 ByRef Result As DataRow)
 
 		' Wrapper om aanroep naar volledige routine op te vangen
@@ -93,7 +93,7 @@ Public Class frmSearch
 	Public Overloads Sub ShowDialog(ByVal Table As String, _
 	 ByVal DisplayFields() As String, ByVal HiddenFields() As String, ByVal SearchFields() As String, _
 	 ByVal SearchText As String, ByVal FixedWhereFields() As String, _
-	 ByVal SortColumnIndex As Integer, ByVal SortDirection As ComponentModel.ListSortDirection, ByRef Result As DataRow)
+	 ByVal SortColumnIndex As Integer, ByVal SortDirection As System.ComponentModel.ListSortDirection, ByRef Result As DataRow)
 
 		m_Table = Table
 		m_HiddenFields = HiddenFields

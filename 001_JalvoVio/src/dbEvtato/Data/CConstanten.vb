@@ -2,7 +2,7 @@ Imports System.Data.Linq
 Imports System.Data.Linq.Mapping
 Imports System.ComponentModel
 
-Namespace dbEvtato.Data
+Namespace dbAutofin.Data
 	
 	''' <summary>
 	''' Maps one row of dbo.CConstanten, which holds the display and validation settings for a

@@ -2,7 +2,7 @@ Imports System.Data.Linq.Mapping
 Imports System.Data.Linq
 Imports System.ComponentModel
 
-Namespace dbEvtato.Data
+Namespace dbAutofin.Data
 
     ''' <summary>
     ''' Maps one row of dbo.Gebruikers. Every setter raises PropertyChanging before the field is

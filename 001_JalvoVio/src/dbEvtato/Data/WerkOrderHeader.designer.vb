@@ -1,4 +1,4 @@
-Namespace dbEvtato.Data
+Namespace dbAutofin.Data
 	
 	<Global.System.Data.Linq.Mapping.TableAttribute(Name:="dbo.WerkOrderHeader")>  _
 	Public Class WerkOrderHeader

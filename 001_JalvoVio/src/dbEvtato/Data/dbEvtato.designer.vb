@@ -4,7 +4,7 @@ Imports System.Linq.Expressions
 Imports System.ComponentModel
 
 
-Namespace dbEvtato.Data
+Namespace dbAutofin.Data
 
     <Global.System.Data.Linq.Mapping.TableAttribute(Name:="dbo.View_PlanningAfspraak")>  _
     Public Class View_PlanningAfspraak
