@@ -75,7 +75,7 @@ Public Class frmSearch
 	 ByRef Result As DataRow)
 
 		' Wrapper om aanroep naar volledige routine op te vangen
-		ShowDialog(Table, DisplayFields, New String() {}, DisplayFields, SearchText, Nothing, -1, System.ComponentModel.ListSortDirection.Ascending, Result)
+		ShowDialog(Table, DisplayFields, New String() {}, SearchFields, SearchText, FixedWhereFields, -1, System.ComponentModel.ListSortDirection.Ascending, Result)
 
 	End Sub
 
@@ -86,7 +86,7 @@ Public Class frmSearch
 	 ByRef Result As DataRow)
 
 		' Wrapper om aanroep naar volledige routine op te vangen
-		ShowDialog(Table, DisplayFields, New String() {}, DisplayFields, SearchText, Nothing, SortColumnIndex, SortDirection, Result)
+		ShowDialog(Table, DisplayFields, New String() {}, SearchFields, SearchText, FixedWhereFields, SortColumnIndex, SortDirection, Result)
 
 	End Sub
 
@@ -144,10 +144,10 @@ Public Class frmSearch
 			For Each strField In FixedWhereFields
 				strSQL &= "(" & strField & ") AND "
 			Next
-			strSQL = strSQL.Substring(0, strSQL.Length - 5)
 		End If
 
 		' OK, begin SQL statement
+		strSQL &= "("
 		For Each strField In SearchFields
 			' ieder sterretje wordt beschouwd als een afzonderlijke zoekterm
 			arrSearchTerms = SearchText.Split("*")
@@ -156,7 +156,7 @@ Public Class frmSearch
 			Next
 		Next
 
-		strSQL = strSQL.Substring(0, strSQL.Length - 4)
+		strSQL = strSQL.Substring(0, strSQL.Length - 4) & ")"
 
 		' Uitvoeren via TorbeZo
 		Dim SqlCmd As New TorbeZo.AttSqlCommand(strSQL)

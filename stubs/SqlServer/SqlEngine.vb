@@ -154,6 +154,9 @@ Friend Class SqlEngine
             Dim decl(n - 1) As String
             For i = 0 To n - 1
                 res.Names(i) = r.GetName(i)
+                ' SQL Server names a column as the query writes it (SELECT pact_naam gives pact_naam); SQLite gives the declared spelling.
+                Dim written = Regex.Match(cmd.CommandText, "(?<![\w@])" & Regex.Escape(res.Names(i)) & "(?!\w)", RegexOptions.IgnoreCase)
+                If written.Success Then res.Names(i) = written.Value
                 decl(i) = r.GetDataTypeName(i)
                 res.Identity(i) = decl(i) = "INTEGER"
             Next
