@@ -52,7 +52,10 @@ Public Module Ui
         AddHandler t.Tick, Sub()
                                Try
                                    If failure IsNot Nothing Then Return
-                                   If i < steps.Length Then
+                                   If i = 0 AndAlso Form.ActiveForm Is Nothing AndAlso extra < 10 Then
+                                       extra += 1                   ' the window manager has not activated the form yet
+                                   ElseIf i < steps.Length Then
+                                       extra = 0
                                        i += 1 : steps(i - 1)()
                                    ElseIf Not shown Then
                                        extra += 1

@@ -723,7 +723,7 @@ Public Class A_TextV3
             ' ValidateText returns Nothing when the text cannot be converted to ValidatingType, or
             ' when ValidatingType is Nothing. The Chars_Numeric and Chars_Only styles set
             ' ValidatingType to Nothing, so they always take the Else branch.
-            m_Value = mtbInput.ValidateText
+            m_Value = ValidateMaskedText()
 
             If m_Value IsNot Nothing Then
 
@@ -788,6 +788,19 @@ Public Class A_TextV3
     End Sub
 
     ''' <summary>
+    ''' What MaskedTextBox.ValidateText does, which Mono does not implement: the text converted to
+    ''' ValidatingType, or Nothing when there is no type or the text does not convert.
+    ''' </summary>
+    Private Function ValidateMaskedText() As Object
+        If mtbInput.ValidatingType Is Nothing Then Return Nothing
+        Try
+            Return ComponentModel.TypeDescriptor.GetConverter(mtbInput.ValidatingType).ConvertFromString(Nothing, Globalization.CultureInfo.CurrentCulture, mtbInput.Text)
+        Catch ex As Exception
+            Return Nothing
+        End Try
+    End Function
+
+    ''' <summary>
     ''' This forwards focus to the visible edit box, not to the UserControl itself.
     ''' </summary>
     Public Sub Focus()
@@ -828,6 +841,17 @@ Public Class A_TextV3
         End If
 
     End Sub
+
+    ''' <summary>
+    ''' ContainerControl.Validate, which Mono does not implement (it only writes "not yet
+    ''' implemented"): validates the edit box as leaving it would, so Value takes the typed text.
+    ''' </summary>
+    Public Shadows Function Validate() As Boolean
+        Dim e As New System.ComponentModel.CancelEventArgs()
+        m_ActiveEditBox_Validating(m_ActiveEditBox, e)
+        If Not e.Cancel Then m_ActiveEditBox_Validated(m_ActiveEditBox, EventArgs.Empty)
+        Return Not e.Cancel
+    End Function
 
     ''' <summary>
     ''' This runs only when Validating did not cancel.
