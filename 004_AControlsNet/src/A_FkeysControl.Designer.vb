@@ -3,7 +3,7 @@ Partial Class A_FkeysControl
 
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         If disposing Then
-            System.Windows.Forms.Application.RemoveMessageFilter(msgFilter)
+            MessageFilters.RemoveMessageFilter(msgFilter)
             If Not (components Is Nothing) Then
                 components.Dispose()
             End If
