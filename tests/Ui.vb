@@ -44,6 +44,8 @@ Public Module Ui
     ''' Calls show (a ShowDialog, or a Show) and runs the steps one per timer tick, so the forms
     ''' handle each key between two steps, also inside their modal loops (ShowDialog, MsgBox).
     ''' A failing step, or a dialog still open after the last step, closes the dialogs and fails.
+    ''' A Show is pumped with Application.DoEvents, which under Mono skips the key preprocessing
+    ''' (ProcessDialogKey), so Tab moves no focus there: forms typed into with Tab go by ShowDialog.
     ''' </summary>
     Public Sub Drive(show As Action, ParamArray steps() As Action)
         StartWindowManager()
@@ -56,7 +58,9 @@ Public Module Ui
                                        extra += 1                   ' the window manager has not activated the form yet
                                    ElseIf i < steps.Length Then
                                        extra = 0
-                                       i += 1 : steps(i - 1)()
+                                       ' Mono fires a tick that fell due during a long step (typing) at once, before
+                                       ' the keys of that step are handled: the interval counts from the step's end.
+                                       t.Stop() : i += 1 : steps(i - 1)() : t.Start()
                                    ElseIf Not shown Then
                                        extra += 1
                                        If extra > 8 Then Throw New Exception("the dialog is still open after the last step")
