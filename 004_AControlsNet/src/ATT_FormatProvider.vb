@@ -1,6 +1,7 @@
 ''' <summary>
 ''' Formats values for the controls. An '@' in a format is a character placeholder: "{0:@@-@@-@@}"
-''' puts the characters of the value in the '@' places with the literal characters between them.
+''' puts the characters of the value in the '@' places with the literal characters between them; the
+''' format's literals are first dropped from the value, so a formatted value formats the same again.
 ''' Nothing and DBNull give "". Any other format goes to the value's own ToString(format, culture).
 ''' </summary>
 Public Class ATT_FormatProvider
@@ -14,7 +15,7 @@ Public Class ATT_FormatProvider
     Public Function Format(ByVal formatString As String, ByVal arg As Object, ByVal formatProvider As IFormatProvider) As String Implements ICustomFormatter.Format
         If arg Is Nothing OrElse IsDBNull(arg) Then Return ""
         If formatString IsNot Nothing AndAlso formatString.Contains("@") Then
-            Dim chars As String = arg.ToString()
+            Dim chars As String = String.Concat(arg.ToString().Where(Function(ch) ch = "@"c OrElse Not formatString.Contains(ch)))
             Dim result As New System.Text.StringBuilder()
             Dim index As Integer = 0
             For Each c As Char In formatString

@@ -24,7 +24,7 @@ Partial Public Class A_ComboBox
     Private pr_DataTableName As String = ""
     Private pr_DataType As System.Type = Nothing
 
-    Private m_Text As String
+    Private m_Text As String = ""
     Private m_Item As Object
     Private m_Value As Object
     Private m_GotFocus As Boolean = False

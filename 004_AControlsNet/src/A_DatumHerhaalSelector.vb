@@ -171,7 +171,7 @@ Public Class A_DatumHerhaalSelector
                 If pr_Settings.EveryNth = EveryNths.PerPeriod Then
                     pr_Settings.EveryNth = EveryNths.First
                 End If
-                cbMaand_Zoveelste.Value = pr_Settings.EveryNth
+                cbMaand_Zoveelste.Value = CInt(pr_Settings.EveryNth)
                 cbMaand_Dag.Value = PickDay(pr_Settings)
                 tbMaand_Maanden2.Value = pr_Settings.Period
             Case PerPeriods.Jaar
@@ -190,7 +190,7 @@ Public Class A_DatumHerhaalSelector
                     ' Period is reused here as a month number. In month mode it is the interval in
                     ' months, and in day and week modes the interval in days or weeks.
                     cbJaar_Maand2.Value = pr_Settings.Period
-                    cbJaar_Zoveelste.Value = pr_Settings.EveryNth
+                    cbJaar_Zoveelste.Value = CInt(pr_Settings.EveryNth)
                     cbJaar_Dag.Value = PickDay(pr_Settings)
                 End If
         End Select

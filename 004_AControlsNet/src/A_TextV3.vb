@@ -234,13 +234,13 @@ Public Class A_TextV3
                     pr_FilterString = "ABCDEFGHIJKLMNOPQRSTUVWXYZ0123456789-.,"
                     pr_FilterStringMode = Enums.FilterStringModes.Characters_Allowed
                     mtbInput.PromptChar = " "c
-                    mtbInput.ValidatingType = Nothing
+                    mtbInput.ValidatingType = GetType(System.String)
 
                 Case Enums.ControlStyles.Chars_Only, Enums.ControlStyles.Chars_Only_To_CAPS
                     pr_FilterString = "ABCDEFGHIJKLMNOPQRSTUVWXYZ"
                     pr_FilterStringMode = Enums.FilterStringModes.Characters_Allowed
                     mtbInput.PromptChar = " "c
-                    mtbInput.ValidatingType = Nothing
+                    mtbInput.ValidatingType = GetType(System.String)
 
                 Case Enums.ControlStyles.DateField
                     pr_FilterString = "0123456789-"
@@ -721,8 +721,7 @@ Public Class A_TextV3
         If TypeOf (m_ActiveEditBox) Is System.Windows.Forms.MaskedTextBox Then
 
             ' ValidateText returns Nothing when the text cannot be converted to ValidatingType, or
-            ' when ValidatingType is Nothing. The Chars_Numeric and Chars_Only styles set
-            ' ValidatingType to Nothing, so they always take the Else branch.
+            ' when ValidatingType is Nothing.
             m_Value = mtbInput.ValidateText
 
             If m_Value IsNot Nothing Then
