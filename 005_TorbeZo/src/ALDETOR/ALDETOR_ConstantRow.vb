@@ -152,6 +152,16 @@ Public Class ALDETOR_ConstantRow
 
     Private m_A_TextPrefixZeroos As Boolean
 
+    Public Property A_TextStyle() As Integer
+        Get
+            Return m_A_TextStyle
+        End Get
+        Set(ByVal Value As Integer)
+            m_A_TextStyle = Value
+        End Set
+    End Property
+    Private m_A_TextStyle As Integer
+
     Public Property AllowSpace() As Boolean
         Get
             Return m_AllowSpace

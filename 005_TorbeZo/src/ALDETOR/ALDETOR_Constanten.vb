@@ -76,7 +76,7 @@ Public Class ALDETOR_Constanten
         ' Single quotes are doubled so a field name can be placed inside the literal. An empty
         ' string is returned when no row comes back.
         AddStr(Sql, "Where cs_Veldnaam = '" & Replace(pVeldnaam.Trim, "'", "''") & "'")
-        dr = BuildDataRow(Sql, Nothing)
+        dr = BuildDataRow(Sql, m_Connection)
 
         If Not dr Is Nothing Then
             GetTablename = dr.Item("cs_Tabelnaam").ToString
@@ -511,7 +511,7 @@ Public Class ALDETOR_Constanten
                 AddStr(SqlCheck, "Where cs_Tabelnaam = '" & Replace(CStr(dr2.Item("Table_Name")), "'", "''") & "' and cs_Veldnaam not in " & SqlTables)
                 AddStr(SqlCheck, "and cs_ConstanteType = 0")
 
-                dt = BuildDataTable(SqlCheck, Nothing, False)
+                dt = BuildDataTable(SqlCheck, m_Connection, False)
                 If Not dt Is Nothing Then
                     For Each drCheck In dt.Rows
                         If drCheck.Item("cs_Veldnaam").ToString <> "betm_Volgnr" Then
@@ -536,7 +536,7 @@ Public Class ALDETOR_Constanten
         SqlCheck = "Select distinct cs_TabelNaam from CConstanten "
         AddStr(SqlCheck, "Where cs_Tabelnaam not in " & SearchNotFound)
         AddStr(SqlCheck, "and cs_ConstanteType = 0")
-        dt = BuildDataTable(SqlCheck, Nothing, False)
+        dt = BuildDataTable(SqlCheck, m_Connection, False)
         If Not dt Is Nothing Then
             For Each drCheck In dt.Rows
                 NotSaveMsg = NotSaveMsg + drCheck.Item("cs_Tabelnaam").ToString + vbNewLine
