@@ -8,7 +8,7 @@ Imports Mono.Data.Sqlite
 ''' <summary>What one statement of a batch gave: a result set, a row count, a transaction change or an error.</summary>
 Friend Class StmtResult
     Public Names As String(), Types As TdsType(), Identity As Boolean(), Rows As New List(Of Object())
-    Public BaseTable As String(), BaseColumn As String(), IsKey As Boolean()
+    Public BaseTable As String(), BaseColumn As String(), IsKey As Boolean(), NotNull As Boolean()
     Public Count As Integer = -1, CurCmd As UShort
     Public Tran As Byte      ' 8 begin, 9 commit, 10 rollback (ENVCHANGE types)
     Public [Error] As String
@@ -158,7 +158,7 @@ Friend Class SqlEngine
                 res.Identity(i) = decl(i) = "INTEGER"
             Next
             If KeyInfo Then
-                res.BaseTable = New String(n - 1) {} : res.BaseColumn = New String(n - 1) {} : res.IsKey = New Boolean(n - 1) {}
+                res.BaseTable = New String(n - 1) {} : res.BaseColumn = New String(n - 1) {} : res.IsKey = New Boolean(n - 1) {} : res.NotNull = New Boolean(n - 1) {}
                 Dim schema = r.GetSchemaTable()
                 For i = 0 To n - 1
                     Dim row = schema.Rows(i)
@@ -169,6 +169,7 @@ Friend Class SqlEngine
                     If res.BaseTable(i) Is Nothing Then Continue For
                     Dim info = ColumnInfo(res.BaseTable(i))
                     res.IsKey(i) = info.ContainsKey(res.BaseColumn(i)) AndAlso info(res.BaseColumn(i)) = 2
+                    res.NotNull(i) = info.ContainsKey(res.BaseColumn(i)) AndAlso info(res.BaseColumn(i)) >= 1
                 Next
             End If
             If Not FmtOnly Then
@@ -186,6 +187,7 @@ Friend Class SqlEngine
                     t = TdsType.FromValue(first)
                     If t.Code = TdsType.NVARCHAR AndAlso res.Rows.Any(Function(row) TypeOf row(i) Is String AndAlso CStr(row(i)).Length > 4000) Then t.Size = &HFFFF
                 End If
+                If res.NotNull IsNot Nothing AndAlso res.NotNull(i) Then t.Fixed = t.FixedCode <> 0
                 res.Types(i) = t
             Next
             res.Count = res.Rows.Count : res.CurCmd = &HC1

@@ -8,6 +8,22 @@ Imports System.Text.RegularExpressions
 Friend Class TdsType
     Public Code As Byte, Size As Integer, Prec As Byte, Scale As Byte
     Public SqlName As String = "nvarchar"
+    ''' <summary>Sent as the fixed-length type (INT4, BIT, DATETIME, ...), as SQL Server does for a NOT NULL
+    ''' column: SqlClient then reads such a column's values without a length byte.</summary>
+    Public [Fixed] As Boolean
+
+    Public ReadOnly Property FixedCode As Byte
+        Get
+            Select Case Code
+                Case INTN : Return If(Size = 1, &H30, If(Size = 2, &H34, If(Size = 4, &H38, &H7F)))
+                Case BITN : Return &H32
+                Case FLTN : Return If(Size = 4, &H3B, &H3E)
+                Case MONEYN : Return If(Size = 8, &H3C, 0)
+                Case DATETIMN : Return If(Size = 8, &H3D, 0)
+            End Select
+            Return 0
+        End Get
+    End Property
 
     Public Const INTN As Byte = &H26, BITN As Byte = &H68, DECIMALN As Byte = &H6A, FLTN As Byte = &H6D,
         MONEYN As Byte = &H6E, DATETIMN As Byte = &H6F, GUIDTYPE As Byte = &H24,
@@ -191,6 +207,7 @@ Friend Class TdsType
 
     ''' <summary>Writes the TYPE_INFO (COLMETADATA, RETURNVALUE).</summary>
     Public Sub WriteInfo(w As BinaryWriter)
+        If [Fixed] Then w.Write(FixedCode) : Return
         w.Write(Code)
         Select Case Code
             Case DECIMALN, &H6C : w.Write(CByte(Size)) : w.Write(Prec) : w.Write(Scale)
@@ -227,7 +244,7 @@ Friend Class TdsType
             Return
         End If
         If isNull Then w.Write(CByte(0)) : Return
-        w.Write(CByte(Size))
+        If Not [Fixed] Then w.Write(CByte(Size))
         Select Case Code
             Case INTN
                 Dim l = Convert.ToInt64(If(TypeOf v Is Boolean, If(CBool(v), 1, 0), v), CultureInfo.InvariantCulture)

@@ -183,8 +183,10 @@ CREATE TABLE dbo.AVastGeg (
 )
 GO
 
+-- cs_DatabaseNaam is wider than the entity's VarChar(10): ALDETOR_Constanten.VulTabelConstanten
+-- stores "ATLEp_Development" there.
 CREATE TABLE dbo.CConstanten (
-    cs_DatabaseNaam varchar(10) NOT NULL,
+    cs_DatabaseNaam varchar(20) NOT NULL,
     cs_TabelNaam varchar(40) NOT NULL,
     cs_VeldNaam varchar(40) NOT NULL,
     cs_ConstanteType smallint NOT NULL DEFAULT (0),
