@@ -78,7 +78,7 @@ Partial Class frmAfspraak
         Me.txtDatum.InvalidDateAction = A_Controls_Net.Enums.InvalidDateActions.TextShowError_ValueSetNull
         Me.txtDatum.LabelEnabled = True
         Me.txtDatum.LabelText = "Datum"
-        Me.txtDatum.LabelWidth = 110
+        Me.txtDatum.LabelWidth = 130
         Me.txtDatum.Location = New System.Drawing.Point(6, 18)
         Me.txtDatum.Margin = New System.Windows.Forms.Padding(1)
         Me.txtDatum.MaskString = "00-00-0000"
@@ -117,7 +117,7 @@ Partial Class frmAfspraak
         Me.txtStartTijd.InvalidDateAction = A_Controls_Net.Enums.InvalidDateActions.TextShowError_ValueSetNull
         Me.txtStartTijd.LabelEnabled = True
         Me.txtStartTijd.LabelText = "Starttijd"
-        Me.txtStartTijd.LabelWidth = 110
+        Me.txtStartTijd.LabelWidth = 130
         Me.txtStartTijd.Location = New System.Drawing.Point(6, 40)
         Me.txtStartTijd.Margin = New System.Windows.Forms.Padding(1)
         Me.txtStartTijd.MaskString = "00:00"
@@ -156,7 +156,7 @@ Partial Class frmAfspraak
         Me.txtDuur.InvalidDateAction = A_Controls_Net.Enums.InvalidDateActions.TextShowError_ValueSetNull
         Me.txtDuur.LabelEnabled = True
         Me.txtDuur.LabelText = "Duur (minuten)"
-        Me.txtDuur.LabelWidth = 110
+        Me.txtDuur.LabelWidth = 130
         Me.txtDuur.Location = New System.Drawing.Point(6, 62)
         Me.txtDuur.Margin = New System.Windows.Forms.Padding(1)
         Me.txtDuur.MaskString = ""
@@ -193,13 +193,14 @@ Partial Class frmAfspraak
         Me.cbMonteur.IconType = A_Controls_Net.Enums.IconTypes.Normal
         Me.cbMonteur.LabelEnabled = True
         Me.cbMonteur.LabelText = "Monteur"
-        Me.cbMonteur.LabelWidth = 110
+        Me.cbMonteur.LabelWidth = 130
         Me.cbMonteur.Location = New System.Drawing.Point(6, 84)
         Me.cbMonteur.MinimumSize = New System.Drawing.Size(0, 20)
         Me.cbMonteur.Name = "cbMonteur"
         Me.cbMonteur.SelectedIndex = -1
         Me.cbMonteur.SelectedValue = Nothing
         Me.cbMonteur.Size = New System.Drawing.Size(470, 21)
+        Me.cbMonteur.Text = ""
         Me.cbMonteur.TabIndex = 3
         Me.cbMonteur.ToolTip = ""
         Me.cbMonteur.ValueMember = ""
@@ -224,7 +225,7 @@ Partial Class frmAfspraak
         Me.txtWerkorder.InvalidDateAction = A_Controls_Net.Enums.InvalidDateActions.TextShowError_ValueSetNull
         Me.txtWerkorder.LabelEnabled = True
         Me.txtWerkorder.LabelText = "Werkordernummer"
-        Me.txtWerkorder.LabelWidth = 110
+        Me.txtWerkorder.LabelWidth = 130
         Me.txtWerkorder.Location = New System.Drawing.Point(6, 107)
         Me.txtWerkorder.Margin = New System.Windows.Forms.Padding(1)
         Me.txtWerkorder.MaskString = ""
@@ -250,17 +251,19 @@ Partial Class frmAfspraak
         Me.lblWerkorderInfo.DataFieldName = ""
         Me.lblWerkorderInfo.DataTableName = ""
         Me.lblWerkorderInfo.DataType = Nothing
+        Me.lblWerkorderInfo.EmptyMask = ""
         Me.lblWerkorderInfo.FormatString = ""
         Me.lblWerkorderInfo.IconType = A_Controls_Net.Enums.IconTypes.Normal
         Me.lblWerkorderInfo.LabelEnabled = True
         Me.lblWerkorderInfo.LabelText = "Voertuig / klant"
-        Me.lblWerkorderInfo.LabelWidth = 110
+        Me.lblWerkorderInfo.LabelWidth = 130
         Me.lblWerkorderInfo.Location = New System.Drawing.Point(6, 129)
         Me.lblWerkorderInfo.MinimumSize = New System.Drawing.Size(0, 20)
         Me.lblWerkorderInfo.MultiLine = False
         Me.lblWerkorderInfo.Name = "lblWerkorderInfo"
         Me.lblWerkorderInfo.Size = New System.Drawing.Size(470, 20)
         Me.lblWerkorderInfo.TabIndex = 5
+        Me.lblWerkorderInfo.Text = ""
         Me.lblWerkorderInfo.ToolTip = ""
         '
         'cbActiviteit
@@ -281,13 +284,14 @@ Partial Class frmAfspraak
         Me.cbActiviteit.IconType = A_Controls_Net.Enums.IconTypes.Normal
         Me.cbActiviteit.LabelEnabled = True
         Me.cbActiviteit.LabelText = "Activiteit"
-        Me.cbActiviteit.LabelWidth = 110
+        Me.cbActiviteit.LabelWidth = 130
         Me.cbActiviteit.Location = New System.Drawing.Point(6, 151)
         Me.cbActiviteit.MinimumSize = New System.Drawing.Size(0, 20)
         Me.cbActiviteit.Name = "cbActiviteit"
         Me.cbActiviteit.SelectedIndex = -1
         Me.cbActiviteit.SelectedValue = Nothing
         Me.cbActiviteit.Size = New System.Drawing.Size(470, 21)
+        Me.cbActiviteit.Text = ""
         Me.cbActiviteit.TabIndex = 6
         Me.cbActiviteit.ToolTip = ""
         Me.cbActiviteit.ValueMember = ""
@@ -312,7 +316,7 @@ Partial Class frmAfspraak
         Me.txtOpmerking.InvalidDateAction = A_Controls_Net.Enums.InvalidDateActions.TextShowError_ValueSetNull
         Me.txtOpmerking.LabelEnabled = True
         Me.txtOpmerking.LabelText = "Opmerking algemeen"
-        Me.txtOpmerking.LabelWidth = 110
+        Me.txtOpmerking.LabelWidth = 130
         Me.txtOpmerking.Location = New System.Drawing.Point(6, 175)
         Me.txtOpmerking.Margin = New System.Windows.Forms.Padding(1)
         Me.txtOpmerking.MaskString = ""
@@ -351,7 +355,7 @@ Partial Class frmAfspraak
         Me.txtOpmerkingMonteur.InvalidDateAction = A_Controls_Net.Enums.InvalidDateActions.TextShowError_ValueSetNull
         Me.txtOpmerkingMonteur.LabelEnabled = True
         Me.txtOpmerkingMonteur.LabelText = "Opmerking monteur"
-        Me.txtOpmerkingMonteur.LabelWidth = 110
+        Me.txtOpmerkingMonteur.LabelWidth = 130
         Me.txtOpmerkingMonteur.Location = New System.Drawing.Point(6, 221)
         Me.txtOpmerkingMonteur.Margin = New System.Windows.Forms.Padding(1)
         Me.txtOpmerkingMonteur.MaskString = ""

@@ -723,7 +723,7 @@ Public Class A_TextV3
             ' ValidateText returns Nothing when the text cannot be converted to ValidatingType, or
             ' when ValidatingType is Nothing. The Chars_Numeric and Chars_Only styles set
             ' ValidatingType to Nothing, so they always take the Else branch.
-            m_Value = mtbInput.ValidateText
+            m_Value = ValidateMaskedText()
 
             If m_Value IsNot Nothing Then
 
@@ -786,6 +786,19 @@ Public Class A_TextV3
 
 
     End Sub
+
+    ''' <summary>
+    ''' What MaskedTextBox.ValidateText does, which Mono does not implement: the text converted to
+    ''' ValidatingType, or Nothing when there is no type or the text does not convert.
+    ''' </summary>
+    Private Function ValidateMaskedText() As Object
+        If mtbInput.ValidatingType Is Nothing Then Return Nothing
+        Try
+            Return ComponentModel.TypeDescriptor.GetConverter(mtbInput.ValidatingType).ConvertFromString(Nothing, Globalization.CultureInfo.CurrentCulture, mtbInput.Text)
+        Catch ex As Exception
+            Return Nothing
+        End Try
+    End Function
 
     ''' <summary>
     ''' This forwards focus to the visible edit box, not to the UserControl itself.
