@@ -15,6 +15,20 @@ Friend Module ComRegistration
         Return "CLSID\" & t.GUID.ToString("B")
     End Function
 
+    ''' <summary>
+    ''' The type library ID regasm gives the assembly; where the runtime cannot tell (Mono), one
+    ''' derived from the assembly's name and version, the same on every registration.
+    ''' </summary>
+    Private Function TypeLibGuid(ByVal asm As Reflection.Assembly) As Guid
+        Try
+            Return Marshal.GetTypeLibGuidForAssembly(asm)
+        Catch ex As NotImplementedException
+            Using md5 As Security.Cryptography.MD5 = Security.Cryptography.MD5.Create()
+                Return New Guid(md5.ComputeHash(Text.Encoding.UTF8.GetBytes(asm.GetName().Name & " " & asm.GetName().Version.ToString())))
+            End Using
+        End Try
+    End Function
+
     Public Sub RegisterControl(ByVal t As Type)
         Using key As RegistryKey = Registry.ClassesRoot.CreateSubKey(ClassKeyName(t))
             key.CreateSubKey("Control").Close()
@@ -22,7 +36,7 @@ Friend Module ComRegistration
                 misc.SetValue("", MiscStatus.ToString())
             End Using
             Using tlb As RegistryKey = key.CreateSubKey("TypeLib")
-                tlb.SetValue("", Marshal.GetTypeLibGuidForAssembly(t.Assembly).ToString("B"))
+                tlb.SetValue("", TypeLibGuid(t.Assembly).ToString("B"))
             End Using
             Using ver As RegistryKey = key.CreateSubKey("Version")
                 Dim v As Version = t.Assembly.GetName().Version
