@@ -843,6 +843,17 @@ Public Class A_TextV3
     End Sub
 
     ''' <summary>
+    ''' ContainerControl.Validate, which Mono does not implement (it only writes "not yet
+    ''' implemented"): validates the edit box as leaving it would, so Value takes the typed text.
+    ''' </summary>
+    Public Shadows Function Validate() As Boolean
+        Dim e As New System.ComponentModel.CancelEventArgs()
+        m_ActiveEditBox_Validating(m_ActiveEditBox, e)
+        If Not e.Cancel Then m_ActiveEditBox_Validated(m_ActiveEditBox, EventArgs.Empty)
+        Return Not e.Cancel
+    End Function
+
+    ''' <summary>
     ''' This runs only when Validating did not cancel.
     ''' </summary>
     Private Sub m_ActiveEditBox_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles m_ActiveEditBox.Validated
