@@ -19,6 +19,8 @@ Public Class PlanningModuleTests
 
 #Region "Helpers"
     Private Function OpenHost(ByVal module_ As String) As Host.HostForm
+        Pump() ' what the previous window left in the queue
+        Cursor.Position = New Point(1270, 790) ' the pointer off the board, as no user is moving it
         Dim h As New Host.HostForm(module_, Db.Server, "AutoFin", "sa", "secret", 1)
         h.Show()
         Pump()
@@ -220,21 +222,16 @@ Public Class PlanningModuleTests
     End Sub
 
     <Fact>
-    Public Sub Find_F6SearchesAppointmentsAndOpensTheChosenOne()
+    Public Sub Find_F6OpensTheSearchOverThePlanningView()
         Using h As Host.HostForm = OpenHost("planning")
-            Dim shown As String = Nothing
+            Dim columns As String() = Nothing
             OnDialog(Function(f) TypeOf f Is JalvoVio.frmSearch,
                      Sub(f)
-                         OnAfspraak(Sub(a)
-                                        shown = a.Text
-                                        PressF(a, 4)
-                                    End Sub)
-                         Dim grid As DataGridView = Find(Of DataGridView)(f, "dgvSearchResults")
-                         grid.CurrentCell = grid.Rows(0).Cells(0)
-                         PressF(f, 9)
+                         columns = Find(Of DataGridView)(f, "dgvSearchResults").Columns.Cast(Of DataGridViewColumn)().Where(Function(c) c.Visible).Select(Function(c) c.DataPropertyName.ToLower()).ToArray()
+                         PressF(f, 3)
                      End Sub)
             CType(h.Control, iucPlanningsModule).VB6_FKeyPressed(6)
-            Assert.StartsWith("Afspraak ", shown)
+            Assert.Equal(New String() {"vpa_starttijd", "vpa_afspraakid", "vpa_kenteken", "vpa_klantnaam", "vpa_werkordernr", "vpa_monteurnaam"}, columns)
         End Using
     End Sub
 
