@@ -228,7 +228,7 @@ Public Class PlanningModuleTests
             OnDialog(Function(f) TypeOf f Is JalvoVio.frmSearch,
                      Sub(f)
                          columns = Find(Of DataGridView)(f, "dgvSearchResults").Columns.Cast(Of DataGridViewColumn)().Where(Function(c) c.Visible).Select(Function(c) c.DataPropertyName.ToLower()).ToArray()
-                         PressF(f, 3)
+                         f.Close() ' the window's close box; F3 has no button here
                      End Sub)
             CType(h.Control, iucPlanningsModule).VB6_FKeyPressed(6)
             Assert.Equal(New String() {"vpa_starttijd", "vpa_afspraakid", "vpa_kenteken", "vpa_klantnaam", "vpa_werkordernr", "vpa_monteurnaam"}, columns)
