@@ -25,7 +25,21 @@ INSERT INTO PlanningActiviteit (pact_Naam, pact_Omschrijving, pact_Absentie) VAL
 INSERT INTO CConstanten (cs_DatabaseNaam, cs_TabelNaam, cs_VeldNaam, cs_Omschrijving, cs_Alignment, cs_FormatString, cs_MaxLength) VALUES ('AutoFin', 'PlanningActiviteit', 'pact_ActiviteitID', 'Nummer', 1, '000000', 6)
 INSERT INTO CConstanten (cs_DatabaseNaam, cs_TabelNaam, cs_VeldNaam, cs_Omschrijving, cs_Alignment, cs_MaxLength) VALUES ('AutoFin', 'PlanningActiviteit', 'pact_Naam', 'Activiteit', 0, 25)
 INSERT INTO CConstanten (cs_DatabaseNaam, cs_TabelNaam, cs_VeldNaam, cs_Omschrijving, cs_Alignment, cs_FormatString) VALUES ('AutoFin', 'View_PlanningAfspraak', 'vpa_Kenteken', 'Kenteken', 2, '@@-@@-@@')")
+        FreshProgram()
         DC = New JalvoVio.JalvoVio("127.0.0.1," & Port, "AutoFin", "sa", "x", 1)
+    End Sub
+
+    ''' <summary>
+    ''' What a new start of the program gives: JalvoVio's Shared DataContext as it is at start-up (no
+    ''' entities cached from another test class's database), no pooled connections to stand-ins
+    ''' that other test classes have stopped, and no F-key message filters of their forms (a closed
+    ''' frmSearch that nobody disposed would still refresh itself on F6 from a stopped stand-in).
+    ''' </summary>
+    Public Shared Sub FreshProgram()
+        Data.SqlClient.SqlConnection.ClearAllPools()
+        CType(GetType(Application).GetField("message_filters", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing), ArrayList).Clear()
+        GetType(JalvoVio.JalvoVio).GetField("g_DataContext", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static) _
+            .SetValue(Nothing, New JalvoVio.dbAutofin.dcAutofinDataContext())
     End Sub
 
     Public ReadOnly Property ConnectionString As String
@@ -44,6 +58,7 @@ INSERT INTO CConstanten (cs_DatabaseNaam, cs_TabelNaam, cs_VeldNaam, cs_Omschrij
 
     Public Sub Dispose() Implements IDisposable.Dispose
         server.Stop()
+        Data.SqlClient.SqlConnection.ClearAllPools()
         IO.File.Delete(dbFile)
     End Sub
 End Class

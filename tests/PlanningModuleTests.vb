@@ -224,14 +224,17 @@ Public Class PlanningModuleTests
     <Fact>
     Public Sub Find_F6OpensTheSearchOverThePlanningView()
         Using h As Host.HostForm = OpenHost("planning")
-            Dim columns As String() = Nothing
+            Dim columns As String() = Nothing, rows As Integer = 0
             OnDialog(Function(f) TypeOf f Is JalvoVio.frmSearch,
                      Sub(f)
                          columns = Find(Of DataGridView)(f, "dgvSearchResults").Columns.Cast(Of DataGridViewColumn)().Where(Function(c) c.Visible).Select(Function(c) c.DataPropertyName.ToLower()).ToArray()
+                         rows = Find(Of DataGridView)(f, "dgvSearchResults").Rows.Count
                          f.Close() ' the window's close box; F3 has no button here
                      End Sub)
             CType(h.Control, iucPlanningsModule).VB6_FKeyPressed(6)
             Assert.Equal(New String() {"vpa_starttijd", "vpa_afspraakid", "vpa_kenteken", "vpa_klantnaam", "vpa_werkordernr", "vpa_monteurnaam"}, columns)
+            ' The host's branch (1) has appointments: the search shows them.
+            Assert.True(rows > 0)
         End Using
     End Sub
 
@@ -300,6 +303,7 @@ Public Class PlanningDb
         StandIn.RunScript(schema)
         StandIn.RunScript(IO.Path.Combine(root, "examples", "Host", "demo-data.sql"))
         Server = "127.0.0.1," & StandIn.Start(0)
+        AutoFinFixture.FreshProgram()
     End Sub
 
     ''' <summary>Runs SQL on the stand-in with @p0, @p1... and returns the first value.</summary>
@@ -317,6 +321,7 @@ Public Class PlanningDb
 
     Public Sub Dispose() Implements IDisposable.Dispose
         StandIn.Stop()
+        SqlConnection.ClearAllPools()
         IO.File.Delete(File)
     End Sub
 End Class

@@ -24,6 +24,7 @@ Public Class TorbeZoDataTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         server.Stop()
+        Data.SqlClient.SqlConnection.ClearAllPools()
         IO.File.Delete(dbFile)
     End Sub
 

@@ -463,7 +463,7 @@ Public Class frmPlanning
             New String() {"vpa_starttijd", "vpa_afspraakid", "vpa_kenteken", "vpa_klantnaam", "vpa_werkordernr", "vpa_monteurnaam"}, _
             New String() {"vpa_starttijd", "vpa_afspraakid", "vpa_kenteken", "vpa_klantnaam", "vpa_werkordernr", "vpa_opmerkingalgemeen", "vpa_monteurnaam"}, _
             "", _
-            New String() {"vpa_Filiaalnr=0"}, _
+            New String() {"vpa_Filiaalnr=" & g_DC.FiliaalNummer}, _
             0, System.ComponentModel.ListSortDirection.Descending, _
             SelectedRow)
 
