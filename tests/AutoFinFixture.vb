@@ -30,7 +30,8 @@ INSERT INTO CConstanten (cs_DatabaseNaam, cs_TabelNaam, cs_VeldNaam, cs_Omschrij
     End Sub
 
     ''' <summary>
-    ''' What a new start of the program gives: JalvoVio's Shared DataContext as it is at start-up (no
+    ''' Called when a database-backed test class starts and when it ends. What a new start of the
+    ''' program gives: JalvoVio's Shared DataContext as it is at start-up (no
     ''' entities cached from another test class's database), no pooled connections to stand-ins
     ''' that other test classes have stopped, and no F-key message filters of their forms (a closed
     ''' frmSearch that nobody disposed would still refresh itself on F6 from a stopped stand-in).
@@ -58,7 +59,7 @@ INSERT INTO CConstanten (cs_DatabaseNaam, cs_TabelNaam, cs_VeldNaam, cs_Omschrij
 
     Public Sub Dispose() Implements IDisposable.Dispose
         server.Stop()
-        Data.SqlClient.SqlConnection.ClearAllPools()
+        FreshProgram()
         IO.File.Delete(dbFile)
     End Sub
 End Class

@@ -321,7 +321,7 @@ Public Class PlanningDb
 
     Public Sub Dispose() Implements IDisposable.Dispose
         StandIn.Stop()
-        SqlConnection.ClearAllPools()
+        AutoFinFixture.FreshProgram()
         IO.File.Delete(File)
     End Sub
 End Class
