@@ -183,6 +183,20 @@ Public Class PlanningModuleTests
     End Sub
 
     <Fact>
+    Public Sub Appointment_F8InTheDialogOfAHostAddedOneAsksTheHostForAWorkOrder()
+        Using h As Host.HostForm = OpenHost("planning")
+            Dim texts As New List(Of String)
+            OnAfspraak(Sub(f)
+                           AnswerMsgBox(DialogResult.OK, texts)
+                           PressF(f, 8)
+                       End Sub)
+            CType(h.Control, iucPlanningsModule).VB6_AddAppointment(Today.AddDays(3), -1, -1, 20, "Zonder werkorder")
+            Dim id As Object = Db.Scalar("SELECT MAX(pa_AfspraakID) FROM PlanningAfspraak WHERE pa_Opmerking = 'Zonder werkorder'")
+            Assert.Contains("Nieuwe werkorder voor afspraak " & CStr(id), texts.Single())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Appointment_ContextMenuWorkOrderJumpAndDeleteAfterYes()
         Using h As Host.HostForm = OpenHost("planning")
             WeekView(h)

@@ -51,6 +51,7 @@ Public Class frmPlanning
         With frmAfspraak
             Dim ret As frmAfspraak.ReturnValue = .ShowDialog(Me, -1, Datum, Werkordernummer, MonteurID, Duur, NotitieAlgemeen, NotitieMonteur)
             If ret.AddWerkorder AndAlso ret.AfspraakID <> -1 Then
+                RaiseEvent AddWerkorder(ret.AfspraakID)
             End If
 
             .Dispose()
