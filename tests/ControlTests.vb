@@ -181,6 +181,8 @@ Public Class ControlTests
     Public Sub CustomButtonsAndCaptionsChooseTheVisibleButtons()
         ShowForm()
         Dim bar = form.FKeysControl
+        ' A fresh base form shows F4 and F6 only.
+        Assert.Equal({"cmdF4", "cmdF6"}, Child(Of Panel)(bar, "Panel").Controls.Cast(Of Control)().Where(Function(c) c.Visible).OrderBy(Function(c) c.Left).Select(Function(c) c.Name).ToArray())
         bar.CustomButtons = FK.F3Einde Or FK.F8_TOEVOEGEN
         bar.CaptionButton(FK.F8, "F8 (Nieuw)")
         bar.CaptionButton(FK.F1 Or FK.F3, "ignored")

@@ -6,6 +6,9 @@ Public Class FormatProviderTests
     Public Sub AtPlaceholdersTakeTheValuesCharacters()
         Assert.Equal("12-AB-34", String.Format(New ATT_FormatProvider(), "{0:@@-@@-@@}", "12AB34"))
         Assert.Equal("12-AB-34", String.Format(New IXNOTIA_FormatProvider(), "{0:@@-@@-@@}", "12-AB-34"))
+        ' An empty value gives ""; a short one stops at the first '@' with no character left.
+        Assert.Equal("", String.Format(New IXNOTIA_FormatProvider(), "{0:@@-@@-@@}", ""))
+        Assert.Equal("AB-1", String.Format(New IXNOTIA_FormatProvider(), "{0:@@-@@-@@}", "AB1"))
     End Sub
 
     <Fact>

@@ -2,6 +2,7 @@
 ''' Formats values for the controls. An '@' in a format is a character placeholder: "{0:@@-@@-@@}"
 ''' puts the characters of the value in the '@' places with the literal characters between them; the
 ''' format's literals are first dropped from the value, so a formatted value formats the same again.
+''' The format stops at the first '@' that has no character left, so an empty value gives "".
 ''' Nothing and DBNull give "". Any other format goes to the value's own ToString(format, culture).
 ''' </summary>
 Public Class ATT_FormatProvider
@@ -21,7 +22,9 @@ Public Class ATT_FormatProvider
             For Each c As Char In formatString
                 If c <> "@"c Then
                     result.Append(c)
-                ElseIf index < chars.Length Then
+                ElseIf index >= chars.Length Then
+                    Exit For
+                Else
                     result.Append(chars(index))
                     index += 1
                 End If

@@ -51,8 +51,8 @@ Public Class A_FkeysControl
         m_CustomButtons = at_FKeysEnum.F4 Or at_FKeysEnum.F6
         m_KeyArgs = New System.Windows.Forms.KeyEventArgs(Keys.None)
 
-        Set_Buttons()
         PrepareControl()
+        Set_Buttons()
         MyBase.Dock = System.Windows.Forms.DockStyle.Bottom
     End Sub
 
