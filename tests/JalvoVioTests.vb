@@ -74,11 +74,16 @@ Public Class JalvoVioTests
                      (monWed, Monday.AddDays(9), True), (monWed, Monday.AddDays(10), False),
                      (monthDay, New Date(2024, 4, 4), True), (monthDay, New Date(2024, 4, 5), False),
                      (secondTuesday, New Date(2024, 4, 9), True), (secondTuesday, New Date(2024, 4, 16), False),
+                     (secondTuesday, New Date(2024, 10, 8), True), (secondTuesday, New Date(2024, 10, 15), False),
                      (yearly, New Date(2025, 3, 4), True), (yearly, New Date(2025, 3, 5), False),
                      (expired, Monday.AddDays(4), True), (expired, Monday.AddDays(8), False)}
         For Each c In cases
             Assert.True(c.Item3 = dc.AppointmentIsReoccurring(c.Item1, c.Item2, Monday.AddHours(8)), c.ToString())
         Next
+        ' Every five months from 11-11-2030, across the year end.
+        Dim everyFiveMonths = rule(New PlanningHerhaling With {.her_PerPeriode = 3, .her_Periode = 5, .her_EindDatum = New Date(2032, 1, 1)})
+        Assert.True(dc.AppointmentIsReoccurring(everyFiveMonths, New Date(2031, 4, 11), New Date(2030, 11, 11)))
+        Assert.False(dc.AppointmentIsReoccurring(everyFiveMonths, New Date(2031, 6, 11), New Date(2030, 11, 11)))
 
         Dim current = dc.GetPlanningHerhaling(-1, Monday.AddDays(8)).Select(Function(h) h.her_HerhaalID).ToList()
         Assert.Contains(yearly, current)
@@ -146,8 +151,13 @@ Public Class JalvoVioTests
         Dim act As New PlanningActiviteit With {.pact_Naam = "Poetsen", .pact_Omschrijving = "Wassen en poetsen"}
         Dim actID = dc.AddPlanningActiviteit(act)
         Assert.Equal("Poetsen", dc.GetPlanningActiviteit(actID).Single().pact_Naam)
+        ' An appointment planned on the activity goes with it, and so do its users.
+        Dim onActivity = dc.AddPlanningAfspraak(New PlanningAfspraak With {.pa_StartTijd = Monday.AddDays(28).AddHours(9), .pa_TijdsDuur = 30, .pa_Activiteitnr = actID, .pa_Opmerking = "poetsen"})
+        Assert.True(dc.AddPlanningGebruiker(New PlanningGebruiker With {.pg_AfspraakID = onActivity, .pg_UserID = 1, .pg_Opmerking = ""}))
         Assert.True(dc.DelPlanningActiviteit(act))
         Assert.Null(dc.GetPlanningActiviteit(actID))
+        Assert.Null(dc.GetViewPlanningAfspraak(onActivity))
+        Assert.Null(dc.GetPlanningGebruiker(onActivity))
 
         Dim id = Afspraak(Monday.AddDays(35).AddHours(9), 60, 1)
         Assert.True(dc.AddPlanningGebruiker(New PlanningGebruiker With {.pg_AfspraakID = id, .pg_UserID = 3, .pg_Opmerking = ""}))

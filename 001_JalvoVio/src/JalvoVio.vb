@@ -456,7 +456,7 @@ WelLock:
 
                             ' Alleen op perioden die matchen
                             ' Check door verschil in maanden
-                            Iteratie = Math.Abs(StartDatum.Month - ControleDatum.Month)
+                            Iteratie = (ControleDatum.Year - StartDatum.Year) * 12 + ControleDatum.Month - StartDatum.Month
                             If Iteratie Mod .her_Periode = 0 Then
 
                                 ' bereken dag waarop gecheckt moet worden (iedere x zoveelste ma ect.)
@@ -498,25 +498,16 @@ WelLock:
                                                 If ControleDatum.Day <= 7 Then Result = True
 
                                             Case 2 ' Tweede
-                                                Dim StartWeek As Date
-                                                StartWeek = ControleDatum.AddDays(-ControleDatum.Day + 1)
-                                                StartWeek = StartWeek.AddDays(StartWeek.DayOfWeek - 1)
-                                                ' Alles tussen 7 en 14 dagen aftrek van startdatum
-                                                If ControleDatum.Day - StartWeek.Day > 7 AndAlso ControleDatum.Day - StartWeek.Day <= 14 Then Result = True
+                                                ' The second occurrence of a weekday falls within days 8 to 14.
+                                                If ControleDatum.Day > 7 AndAlso ControleDatum.Day <= 14 Then Result = True
 
                                             Case 3 ' Derde
-                                                Dim StartWeek As Date
-                                                StartWeek = ControleDatum.AddDays(-ControleDatum.Day + 1)
-                                                StartWeek = StartWeek.AddDays(StartWeek.DayOfWeek - 1)
-                                                ' Alles tussen 14 21 dagen aftrek van startdatum
-                                                If ControleDatum.Day - StartWeek.Day > 14 AndAlso ControleDatum.Day - StartWeek.Day <= 21 Then Result = True
+                                                ' The third occurrence of a weekday falls within days 15 to 21.
+                                                If ControleDatum.Day > 14 AndAlso ControleDatum.Day <= 21 Then Result = True
 
                                             Case 4 ' Vierde
-                                                Dim StartWeek As Date
-                                                StartWeek = ControleDatum.AddDays(-ControleDatum.Day + 1)
-                                                StartWeek = StartWeek.AddDays(StartWeek.DayOfWeek - 1)
-                                                ' Alles tussen 21 en 28 dagen aftrek van startdatum
-                                                If ControleDatum.Day - StartWeek.Day > 21 AndAlso ControleDatum.Day - StartWeek.Day <= 28 Then Result = True
+                                                ' The fourth occurrence of a weekday falls within days 22 to 28.
+                                                If ControleDatum.Day > 21 AndAlso ControleDatum.Day <= 28 Then Result = True
 
                                             Case 5 ' Laatste
 
@@ -574,25 +565,16 @@ WelLock:
                                             If ControleDatum.Day <= 7 Then Result = True
 
                                         Case 2 ' Tweede
-                                            Dim StartWeek As Date
-                                            StartWeek = ControleDatum.AddDays(-ControleDatum.Day + 1)
-                                            StartWeek = StartWeek.AddDays(StartWeek.DayOfWeek - 1)
-                                            ' Alles tussen 7 en 14 dagen aftrek van startdatum
-                                            If ControleDatum.Day - StartWeek.Day > 7 AndAlso ControleDatum.Day - StartWeek.Day <= 14 Then Result = True
+                                            ' The second occurrence of a weekday falls within days 8 to 14.
+                                            If ControleDatum.Day > 7 AndAlso ControleDatum.Day <= 14 Then Result = True
 
                                         Case 3 ' Derde
-                                            Dim StartWeek As Date
-                                            StartWeek = ControleDatum.AddDays(-ControleDatum.Day + 1)
-                                            StartWeek = StartWeek.AddDays(StartWeek.DayOfWeek - 1)
-                                            ' Alles tussen 14 21 dagen aftrek van startdatum
-                                            If ControleDatum.Day - StartWeek.Day > 14 AndAlso ControleDatum.Day - StartWeek.Day <= 21 Then Result = True
+                                            ' The third occurrence of a weekday falls within days 15 to 21.
+                                            If ControleDatum.Day > 14 AndAlso ControleDatum.Day <= 21 Then Result = True
 
                                         Case 4 ' Vierde
-                                            Dim StartWeek As Date
-                                            StartWeek = ControleDatum.AddDays(-ControleDatum.Day + 1)
-                                            StartWeek = StartWeek.AddDays(StartWeek.DayOfWeek - 1)
-                                            ' Alles tussen 21 en 28 dagen aftrek van startdatum
-                                            If ControleDatum.Day - StartWeek.Day > 21 AndAlso ControleDatum.Day - StartWeek.Day <= 28 Then Result = True
+                                            ' The fourth occurrence of a weekday falls within days 22 to 28.
+                                            If ControleDatum.Day > 21 AndAlso ControleDatum.Day <= 28 Then Result = True
 
                                         Case 5 ' Laatste
 

@@ -322,7 +322,18 @@ Friend Class SqlEngine
         s = RewriteCalls(s, "DATEADD", AddressOf DateAddCall)
         s = RewriteTop(s)
         If Regex.IsMatch(s, "^\s*CREATE\s+TABLE\b", RegexOptions.IgnoreCase) Then s = CreateTable(s)
+        If Regex.IsMatch(s, "^\s*CREATE\s+TRIGGER\b", RegexOptions.IgnoreCase) Then s = CreateTrigger(s)
         Return Regex.Replace(s, ChrW(1) & "(\d+)" & ChrW(1), Function(m) lits(CInt(m.Groups(1).Value)))
+    End Function
+
+    ''' <summary>CREATE TRIGGER t ON tbl AFTER event AS BEGIN ... END: SQLite's row trigger, a column
+    ''' selected from "deleted" read as the OLD row's, SET NOCOUNT dropped.</summary>
+    Private Shared Function CreateTrigger(s As String) As String
+        Dim m = Regex.Match(s, "^\s*CREATE\s+TRIGGER\s+(\S+)\s+ON\s+(\S+)\s+(?:AFTER|FOR)\s+(\w+)\s+AS\s+BEGIN\b(.*)\bEND\s*$", RX)
+        Dim body = Regex.Replace(m.Groups(4).Value, "\bSET\s+NOCOUNT\s+\w+", "", RX)
+        body = Regex.Replace(body, "\bSELECT\s+(\w+)\s+FROM\s+deleted\b", "SELECT OLD.$1", RX)
+        Return "CREATE TRIGGER " & m.Groups(1).Value & " AFTER " & m.Groups(3).Value & " ON " & m.Groups(2).Value &
+            " FOR EACH ROW BEGIN " & String.Join("; ", SplitStatements(body)) & "; END"
     End Function
 
     Private Shared Function ConvertCall(a As List(Of String)) As String

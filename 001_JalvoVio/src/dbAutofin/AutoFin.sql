@@ -238,6 +238,15 @@ CREATE TABLE dbo.PlanningGebruiker (
 )
 GO
 
+-- Deleting an activity deletes the appointments planned on it, with their users.
+CREATE TRIGGER dbo.trg_PlanningActiviteit_Delete ON dbo.PlanningActiviteit AFTER DELETE AS
+BEGIN
+    SET NOCOUNT ON
+    DELETE FROM dbo.PlanningGebruiker WHERE pg_AfspraakID IN (SELECT pa_AfspraakID FROM dbo.PlanningAfspraak WHERE pa_Activiteitnr IN (SELECT pact_ActiviteitID FROM deleted))
+    DELETE FROM dbo.PlanningAfspraak WHERE pa_Activiteitnr IN (SELECT pact_ActiviteitID FROM deleted)
+END
+GO
+
 -- One row per appointment and assigned user; user 0 ("Algemeen") when nobody is assigned.
 CREATE VIEW dbo.View_PlanningAfspraak AS
 SELECT pa.pa_AfspraakID AS vpa_AfspraakID,
