@@ -181,13 +181,14 @@ Public Class ControlTests
     Public Sub CustomButtonsAndCaptionsChooseTheVisibleButtons()
         ShowForm()
         Dim bar = form.FKeysControl
+        ' A query, so it reads the panel again each time it is enumerated.
+        Dim visible = Child(Of Panel)(bar, "Panel").Controls.Cast(Of Control)().Where(Function(c) c.Visible).OrderBy(Function(c) c.Left)
         ' A fresh base form shows F4 and F6 only.
-        Assert.Equal({"cmdF4", "cmdF6"}, Child(Of Panel)(bar, "Panel").Controls.Cast(Of Control)().Where(Function(c) c.Visible).OrderBy(Function(c) c.Left).Select(Function(c) c.Name).ToArray())
+        Assert.Equal({"cmdF4", "cmdF6"}, visible.Select(Function(c) c.Name).ToArray())
         bar.CustomButtons = FK.F3Einde Or FK.F8_TOEVOEGEN
         bar.CaptionButton(FK.F8, "F8 (Nieuw)")
         bar.CaptionButton(FK.F1 Or FK.F3, "ignored")
         Pump()
-        Dim visible = Child(Of Panel)(bar, "Panel").Controls.Cast(Of Control)().Where(Function(c) c.Visible).OrderBy(Function(c) c.Left)
         Assert.Equal({"cmdF3", "cmdF8"}, visible.Select(Function(c) c.Name).ToArray())
         Assert.Equal({4, 103}, visible.Select(Function(c) c.Left).ToArray())
         Assert.Equal("F8 (Nieuw)", Child(Of Button)(bar, "cmdF8").Text)
