@@ -68,6 +68,7 @@ Public Class JalvoVioTests
         Dim monWed = rule(New PlanningHerhaling With {.her_PerPeriode = 2, .her_Periode = 1, .her_OpMaandag = True, .her_OpWoensdag = True})
         Dim monthDay = rule(New PlanningHerhaling With {.her_PerPeriode = 3, .her_Periode = 1})
         Dim secondTuesday = rule(New PlanningHerhaling With {.her_PerPeriode = 3, .her_Periode = 1, .her_IedereZoveelste = 2, .her_OpDinsdag = True})
+        Dim lastTuesday = rule(New PlanningHerhaling With {.her_PerPeriode = 3, .her_Periode = 1, .her_IedereZoveelste = 5, .her_OpDinsdag = True})
         Dim yearly = rule(New PlanningHerhaling With {.her_PerPeriode = 4, .her_Periode = 1})
         Dim expired = rule(New PlanningHerhaling With {.her_PerPeriode = 1, .her_Periode = 1, .her_EindDatum = Monday.AddDays(6)})
         Dim cases = {(perTwoDays, Monday.AddDays(2), True), (perTwoDays, Monday.AddDays(3), False),
@@ -75,6 +76,7 @@ Public Class JalvoVioTests
                      (monthDay, New Date(2024, 4, 4), True), (monthDay, New Date(2024, 4, 5), False),
                      (secondTuesday, New Date(2024, 4, 9), True), (secondTuesday, New Date(2024, 4, 16), False),
                      (secondTuesday, New Date(2024, 10, 8), True), (secondTuesday, New Date(2024, 10, 15), False),
+                     (lastTuesday, New Date(2024, 4, 30), True), (lastTuesday, New Date(2024, 4, 23), False),
                      (yearly, New Date(2025, 3, 4), True), (yearly, New Date(2025, 3, 5), False),
                      (expired, Monday.AddDays(4), True), (expired, Monday.AddDays(8), False)}
         For Each c In cases

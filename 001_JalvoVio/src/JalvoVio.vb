@@ -511,7 +511,7 @@ WelLock:
 
                                             Case 5 ' Laatste
 
-                                                If CInt(Date.DaysInMonth(ControleDatum.Year, ControleDatum.Month) - ControleDatum.Day) <= 7 Then Result = True
+                                                If CInt(Date.DaysInMonth(ControleDatum.Year, ControleDatum.Month) - ControleDatum.Day) < 7 Then Result = True
 
                                         End Select
 
@@ -578,7 +578,7 @@ WelLock:
 
                                         Case 5 ' Laatste
 
-                                            If CInt(Date.DaysInMonth(ControleDatum.Year, ControleDatum.Month) - ControleDatum.Day) <= 7 Then Result = True
+                                            If CInt(Date.DaysInMonth(ControleDatum.Year, ControleDatum.Month) - ControleDatum.Day) < 7 Then Result = True
 
                                     End Select
 
