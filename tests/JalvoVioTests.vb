@@ -115,6 +115,7 @@ Public Class JalvoVioTests
         Assert.True(dc.CheckAvailabilityViewPlanningAfspraak(0, 1, day.AddHours(10.25), day.AddHours(10.75), JalvoVio.JalvoVio.TimeCheckMode.Check_Block, False, suggested))
         Assert.True(dc.CheckAvailabilityViewPlanningAfspraak(first, 1, day.AddHours(9), day.AddHours(10), JalvoVio.JalvoVio.TimeCheckMode.Check_Block, False, suggested))   ' itself
         Assert.True(dc.CheckAvailabilityViewPlanningAfspraak(0, 3, day.AddHours(9), day.AddHours(10), JalvoVio.JalvoVio.TimeCheckMode.Check_Block, False, suggested))       ' other user
+        Assert.False(dc.CheckAvailabilityViewPlanningAfspraak(0, 1, day.AddHours(8.5), day.AddHours(10.5), JalvoVio.JalvoVio.TimeCheckMode.Check_Block, False, suggested))  ' encloses the first
         Assert.False(dc.CheckAvailabilityViewPlanningAfspraak(0, 1, day.AddHours(10.5), day.AddHours(11.5), JalvoVio.JalvoVio.TimeCheckMode.Check_Block, True, suggested))
         Assert.Equal(day.AddHours(10), suggested)    ' the free hour between the two
         Assert.False(dc.CheckAvailabilityViewPlanningAfspraak(0, 1, day.AddHours(9.5), day.AddHours(11.5), JalvoVio.JalvoVio.TimeCheckMode.Check_Block, True, suggested))
@@ -150,6 +151,7 @@ Public Class JalvoVioTests
         Assert.Equal(60, dc.GetAVastGeg().First().cfg_PlanningDuur)
 
         Assert.Equal({"Ziek"}, dc.GetPlanningActiviteit(-1, True).Select(Function(a) a.pact_Naam))
+        Assert.Equal(-1, dc.AddPlanningActiviteit(New PlanningActiviteit With {.pact_Omschrijving = "zonder naam"}))   ' NOT NULL: refused
         Dim act As New PlanningActiviteit With {.pact_Naam = "Poetsen", .pact_Omschrijving = "Wassen en poetsen"}
         Dim actID = dc.AddPlanningActiviteit(act)
         Assert.Equal("Poetsen", dc.GetPlanningActiviteit(actID).Single().pact_Naam)

@@ -341,13 +341,15 @@ WelLock:
                          And pp.vpa_MonteurID = UserID And pp.vpa_AfspraakID <> AfspraakID _
                          Order By pp.vpa_StartTijd
 
-            ' Block mode, and any unknown mode, matches an existing appointment only when
-            ' StartTime or EndTime lies within it.
+            ' Block mode, and any unknown mode, matches an existing appointment when StartTime or
+            ' EndTime lies within it, or when it lies within StartTime to EndTime.
             Case Else ' block
                 dQuery = From pp In g_DataContext.View_PlanningAfspraak _
                          Where ((StartTime >= pp.vpa_StartTijd And StartTime <= CType(pp.vpa_EindTijd, Date)) _
                                 Or _
-                                (EndTime >= pp.vpa_StartTijd And EndTime <= CType(pp.vpa_EindTijd, Date))) _
+                                (EndTime >= pp.vpa_StartTijd And EndTime <= CType(pp.vpa_EindTijd, Date)) _
+                                Or _
+                                (StartTime <= pp.vpa_StartTijd And EndTime >= CType(pp.vpa_EindTijd, Date))) _
                          And pp.vpa_Filiaalnr = g_Filiaalnr _
                          And pp.vpa_MonteurID = UserID And pp.vpa_AfspraakID <> AfspraakID _
                          Order By pp.vpa_StartTijd
@@ -1003,7 +1005,18 @@ WelLock:
             End If
         Catch ex As Exception
             ' Any exception is swallowed, so False is the only sign of failure and no event is
-            ' raised.
+            ' raised. The failed changes are taken back out of the shared context, so that they
+            ' do not make every later Submit fail as well.
+            For Each Add As Object In changes.Inserts
+                g_DataContext.GetTable(Add.GetType()).DeleteOnSubmit(Add)
+            Next
+            For Each Del As Object In changes.Deletes
+                g_DataContext.GetTable(Del.GetType()).InsertOnSubmit(Del)
+            Next
+            Try
+                g_DataContext.Refresh(RefreshMode.OverwriteCurrentValues, changes.Updates)
+            Catch
+            End Try
             Return False
         End Try
     End Function
