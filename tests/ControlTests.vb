@@ -178,6 +178,20 @@ Public Class ControlTests
     End Sub
 
     <Fact>
+    Public Sub EnterIsRaisedOnlyOnTheFormWithTheFocus()
+        Using other As New DORDAZA_BaseForm()
+            other.Show()
+            Dim txt As New A_TextV3()
+            ShowForm(txt)
+            Dim got As New List(Of DORDAZA_BaseForm)
+            AddHandler form.SpecialKeyPressed, Sub(k) got.Add(form)
+            AddHandler other.SpecialKeyPressed, Sub(k) got.Add(other)
+            PressKey(txt, "Return")
+            Assert.Equal({form}, got.ToArray())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CustomButtonsAndCaptionsChooseTheVisibleButtons()
         ShowForm()
         Dim bar = form.FKeysControl

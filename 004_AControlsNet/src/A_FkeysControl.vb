@@ -350,10 +350,11 @@ Public Class A_FkeysControl
         End If
     End Sub
     ''' <summary>
-    ''' Enter is passed on with no check on which form is active.
+    ''' Enter is passed on only by the control on the form that holds the focus, also when that
+    ''' form lies inside another window.
     ''' </summary>
     Private Sub msgFilter_SpecialKeyPressed(ByVal Key As System.Windows.Forms.Keys) Handles msgFilter.SpecialKeyPressed
-        RaiseEvent SpecialKeyPressed(Key)
+        If Me.ParentForm IsNot Nothing AndAlso Me.ParentForm.ContainsFocus Then RaiseEvent SpecialKeyPressed(Key)
     End Sub
 
     Private Class MyAppFilter
@@ -367,6 +368,10 @@ Public Class A_FkeysControl
         ''' The Win32 key-down message number.
         ''' </summary>
         Private Const WM_KEYDOWN As Integer = 256
+        ''' <summary>
+        ''' The Win32 system key-down message number, which F10 comes as.
+        ''' </summary>
+        Private Const WM_SYSKEYDOWN As Integer = 260
 
         Public Function PreFilterMessage(ByRef m As System.Windows.Forms.Message) As Boolean _
             Implements System.Windows.Forms.IMessageFilter.PreFilterMessage
@@ -380,6 +385,9 @@ Public Class A_FkeysControl
                         Case Keys.Enter
                             RaiseEvent SpecialKeyPressed(m.WParam.ToInt32)
                     End Select
+                Case WM_SYSKEYDOWN
+                    ' F10 comes so on its own, every other key only with Alt held down.
+                    If m.WParam.ToInt32 = Keys.F10 Then RaiseEvent FKeyPressed(m.WParam.ToInt32)
             End Select
         End Function
     End Class
