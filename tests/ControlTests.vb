@@ -260,6 +260,10 @@ Public Class ControlTests
         Assert.Equal(A_DatumHerhaalSelector.EveryNths.PerPeriod, sel.ReoccurenceSettings.EveryNth)
         Assert.Equal(New Date(2024, 3, 20), moved)
         Assert.Equal(New Date(2024, 3, 20), sel.StartDate)
+        ' 30 February gives the last day of February.
+        Child(Of A_ComboBox)(sel, "cbJaar_Maand1").Value = 2
+        Child(Of A_TextV3)(sel, "tbJaar_Dag").Value = 30
+        Assert.Equal(New Date(2024, 2, 29), sel.StartDate)
     End Sub
 
     <Fact>

@@ -220,7 +220,8 @@ Public Class A_DatumHerhaalSelector
             If RBJaar1.Checked Then
                 pr_Settings.EveryNth = EveryNths.PerPeriod
                 ' zelfde als Maand1
-                Dim d As New Date(pr_Date.Year, CType(cbJaar_Maand1.Value, Integer), CInt(tbJaar_Dag.Value))
+                ' A day the month lacks, such as 30 February, gives the month's last day.
+                Dim d As New Date(pr_Date.Year, CType(cbJaar_Maand1.Value, Integer), Math.Min(CInt(tbJaar_Dag.Value), Date.DaysInMonth(pr_Date.Year, CType(cbJaar_Maand1.Value, Integer))))
                 ' StartDate is stored without a time part, so equality here means the same
                 ' calendar day.
                 If Not d = pr_Date Then
@@ -344,9 +345,9 @@ Public Class A_DatumHerhaalSelector
     End Sub
 
     Private Sub TabControl_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl.SelectedIndexChanged
-        ' Each tab page's Tag holds "1" to "4", matching the PerPeriods values, so the late-bound
-        ' cast turns the clicked tab into its period. Renumbering either side breaks this mapping.
-        pr_Settings.PerPeriod = CType(sender.tag, PerPeriods)
+        ' Each tab page's Tag holds "1" to "4", matching the PerPeriods values, so the cast turns
+        ' the selected tab into its period. Renumbering either side breaks this mapping.
+        pr_Settings.PerPeriod = CType(TabControl.SelectedTab.Tag, PerPeriods)
         SetControls()
     End Sub
 
