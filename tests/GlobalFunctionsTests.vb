@@ -44,6 +44,14 @@ Public Class GlobalFunctionsTests
         Assert.Equal(0.0, gf.EigenVal("abc"))
         Assert.Equal(0.0, gf.EigenVal(DBNull.Value))
         Assert.Equal(0.0, gf.EigenVal(Nothing))
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("nl-NL")
+        Try
+            Assert.Equal(1234.56, gf.EigenVal("1.234,56"))
+            Assert.Equal(12.5, gf.EigenVal("12.5"))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
     End Sub
 
     <Fact>

@@ -17,8 +17,13 @@ Public Class A_GlobalFunctions
             If pValue IsNot DBNull.Value Then
                 If Not IsNothing(pValue) Then
                     ' Val only accepts a period as the decimal separator, so commas are turned
-                    ' into periods.
-                    Return Val(CCpIntern(CStr(pValue)))
+                    ' into periods. Beside the decimal separator, the group separator only groups
+                    ' thousands and is dropped first.
+                    Dim s As String = CStr(pValue)
+                    With Globalization.NumberFormatInfo.CurrentInfo
+                        If s.Contains(.NumberDecimalSeparator) Then s = s.Replace(.NumberGroupSeparator, "")
+                    End With
+                    Return Val(CCpIntern(s))
                 End If
             End If
         End If
