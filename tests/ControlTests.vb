@@ -277,6 +277,17 @@ Public Class ControlTests
     End Sub
 
     <Fact>
+    Public Sub OldTextControlTakesAYearDigitTypedOnTheSeparatorAfterTheMonth()
+        Dim txt As New A_Text() With {.Style = A_Text.at_A_TextStyles.DateField}
+        ShowForm(txt)
+        TypeInto(txt, "1503")
+        txt.TxtBox.SelectionStart = 5
+        SendKeys.SendWait("2")
+        Pump()
+        Assert.Equal("15-03-2000", txt.Text)
+    End Sub
+
+    <Fact>
     Public Sub TextNewTakesInputAndShowsErrorOverMandatory()
         Dim txt As New A_TextNew()
         ShowForm(txt)

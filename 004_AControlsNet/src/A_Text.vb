@@ -290,7 +290,7 @@ Public Class A_Text
             Return txt
         End Get
         Set(ByVal value As System.Windows.Forms.TextBox)
-            txt = TxtBox
+            txt = value
         End Set
     End Property
 
@@ -396,7 +396,7 @@ Public Class A_Text
             txt.Text = Value
 
             ' Blank text goes through Clear, so Msg is reset too.
-            If Trim(Value) = "" Then Clear()
+            If Trim(Value) = "" Then Clear() : blnRaiseChangeEvent = False
 
             ' Empty text is not passed to Final_Check, so an empty Boolean field stays empty
             ' here rather than showing BooleanFalseText.
@@ -932,6 +932,8 @@ Public Class A_Text
         Dim formGraphics As Graphics = Me.CreateGraphics()
         ' Draw line to screen.
         formGraphics.DrawLine(linePen, 0, 0, 0, Me.Height)
+        formGraphics.Dispose()
+        linePen.Dispose()
     End Sub
 
     ''' <summary>
@@ -1005,7 +1007,7 @@ Public Class A_Text
                 ' capped, e.g. "25:30" becomes "23:30". Minutes above 59 in a five-character
                 ' time are capped, e.g. "12:75" becomes "12:59".
                 If CInt(Microsoft.VisualBasic.Left(strTime, 2)) > 23 Then
-                    strTime = Replace(strTime, Microsoft.VisualBasic.Left(strTime, 2), "23")
+                    strTime = "23" & Microsoft.VisualBasic.Mid(strTime, 3)
                     fixedHours = True
                 End If
             End If
@@ -1821,7 +1823,7 @@ Begin:
                     iSelStart = 6
 
                 Case 5
-                    iSelStart = 3
+                    iSelStart = 6
                     GoTo Begin
 
                 Case 6
@@ -2090,7 +2092,7 @@ Begin:
             Add_LOCALE_To_String = s
         End If
         If Strings.Left(Add_LOCALE_To_String, 1) = "." Then
-            Add_LOCALE_To_String = "0" + s
+            Add_LOCALE_To_String = "0" + Add_LOCALE_To_String
         End If
     End Function
 
