@@ -289,8 +289,9 @@ Public Class ControlTests
 
     <Fact>
     Public Sub TextNewTakesInputAndShowsErrorOverMandatory()
-        Dim txt As New A_TextNew()
+        Dim txt As New A_TextNew() With {.VerplichtVeld = True}
         ShowForm(txt)
+        Assert.Equal(Color.FromArgb(255, 255, 235, 61), txt.BackColor)
         Dim box = Child(Of MaskedTextBox)(txt, "MaskedTextBox1")
         TypeInto(box, "abc")
         Assert.Equal("abc", box.Text)

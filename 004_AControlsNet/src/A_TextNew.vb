@@ -55,7 +55,8 @@ Public Class A_TextNew
 
     Private Sub A_Text_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         MaskedTextBox1.BackColor = m_Clr_Normaal
-        Me.BackColor = MaskedTextBox1.BackColor
+        ' Flags set before the load keep their colour.
+        Me.BackColor = If(m_InvoerOnjuist, m_Clr_Fout, If(m_InvoerVerplicht, m_Clr_Verplicht, MaskedTextBox1.BackColor))
     End Sub
 
     Private Sub A_Text_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
@@ -76,7 +77,9 @@ Public Class A_TextNew
                 e.Graphics.DrawImage(m_Bar_Normaal, 1, 1, m_Bar_Normaal.Width, Me.Height - 1)
             End If
         End If
-        e.Graphics.DrawLines(New Pen(Color.FromArgb(255, 123, 158, 189), 1), mPoints)
+        Using framePen As New Pen(Color.FromArgb(255, 123, 158, 189), 1)
+            e.Graphics.DrawLines(framePen, mPoints)
+        End Using
     End Sub
 
     Private Sub MaskedTextBox1_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles MaskedTextBox1.GotFocus
