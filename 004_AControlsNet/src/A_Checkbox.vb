@@ -75,9 +75,8 @@ Public Class A_Checkbox
         End Get
         Set(ByVal Value As Enums.IconTypes)
             pr_IconType = Value
-            ' This sets the background directly and ignores focus, so a focused field loses its
-            ' highlight until focus changes. None falls to Case Else and only clears the image,
-            ' leaving the colour as it was.
+            ' The background follows the icon, but a focused field keeps its highlight. None
+            ' falls to Case Else and only clears the image, leaving the colour as it was.
             Select Case pr_IconType
                 Case Enums.IconTypes.Error
                     pbIcon.Image = My.Resources.ShieldError
@@ -97,6 +96,7 @@ Public Class A_Checkbox
                 Case Else
                     pbIcon.Image = Nothing
             End Select
+            If m_GotFocus Then chkInput.BackColor = pr_ColorBackgroundSelected
             ' Layout is redone only when icon visibility has to flip between None and any other
             ' type. Swapping between two visible icons keeps every position.
             If (pbIcon.Visible And pr_IconType = Enums.IconTypes.None) OrElse (Not pbIcon.Visible And pr_IconType <> Enums.IconTypes.None) Then
@@ -112,9 +112,10 @@ Public Class A_Checkbox
         End Get
         Set(ByVal Value As Boolean)
             pr_FieldMandatory = Value
-            If pr_FieldMandatory Then
-                ' This always replaces the current icon, including Error, even when
-                ' FieldContainsError is still True.
+            If pr_FieldContainsError Then
+                ' The error icon stays until FieldContainsError is cleared.
+                IconType = Enums.IconTypes.Error
+            ElseIf pr_FieldMandatory Then
                 IconType = Enums.IconTypes.Exclamation
             Else
                 IconType = Enums.IconTypes.Blank
@@ -221,6 +222,10 @@ Public Class A_Checkbox
         If pr_ToolTip <> "" Then
             ToolTip1.Show(pr_ToolTip, Me)
         End If
+    End Sub
+
+    Private Sub A_ComboBox_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MouseLeave, chkInput.MouseLeave, lblDescription.MouseLeave, pbIcon.MouseLeave
+        ToolTip1.Hide(Me)
     End Sub
 
     Public Property DataFieldName() As String
