@@ -178,6 +178,20 @@ Public Class ControlTests
     End Sub
 
     <Fact>
+    Public Sub EnterIsRaisedOnlyOnTheFormWithTheFocus()
+        Using other As New DORDAZA_BaseForm()
+            other.Show()
+            Dim txt As New A_TextV3()
+            ShowForm(txt)
+            Dim got As New List(Of DORDAZA_BaseForm)
+            AddHandler form.SpecialKeyPressed, Sub(k) got.Add(form)
+            AddHandler other.SpecialKeyPressed, Sub(k) got.Add(other)
+            PressKey(txt, "Return")
+            Assert.Equal({form}, got.ToArray())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CustomButtonsAndCaptionsChooseTheVisibleButtons()
         ShowForm()
         Dim bar = form.FKeysControl
@@ -246,6 +260,10 @@ Public Class ControlTests
         Assert.Equal(A_DatumHerhaalSelector.EveryNths.PerPeriod, sel.ReoccurenceSettings.EveryNth)
         Assert.Equal(New Date(2024, 3, 20), moved)
         Assert.Equal(New Date(2024, 3, 20), sel.StartDate)
+        ' 30 February gives the last day of February.
+        Child(Of A_ComboBox)(sel, "cbJaar_Maand1").Value = 2
+        Child(Of A_TextV3)(sel, "tbJaar_Dag").Value = 30
+        Assert.Equal(New Date(2024, 2, 29), sel.StartDate)
     End Sub
 
     <Fact>
@@ -259,9 +277,21 @@ Public Class ControlTests
     End Sub
 
     <Fact>
-    Public Sub TextNewTakesInputAndShowsErrorOverMandatory()
-        Dim txt As New A_TextNew()
+    Public Sub OldTextControlTakesAYearDigitTypedOnTheSeparatorAfterTheMonth()
+        Dim txt As New A_Text() With {.Style = A_Text.at_A_TextStyles.DateField}
         ShowForm(txt)
+        TypeInto(txt, "1503")
+        txt.TxtBox.SelectionStart = 5
+        SendKeys.SendWait("2")
+        Pump()
+        Assert.Equal("15-03-2000", txt.Text)
+    End Sub
+
+    <Fact>
+    Public Sub TextNewTakesInputAndShowsErrorOverMandatory()
+        Dim txt As New A_TextNew() With {.VerplichtVeld = True}
+        ShowForm(txt)
+        Assert.Equal(Color.FromArgb(255, 255, 235, 61), txt.BackColor)
         Dim box = Child(Of MaskedTextBox)(txt, "MaskedTextBox1")
         TypeInto(box, "abc")
         Assert.Equal("abc", box.Text)
