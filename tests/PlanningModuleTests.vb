@@ -110,7 +110,9 @@ Public Class PlanningModuleTests
             Dim dtp As DateTimePicker = Find(Of DateTimePicker)(frm, "dtpBegindatumPeriode")
             ' Default period 10 (work week): five day columns from the start of the week.
             Assert.Equal(5, Strips(h).Count)
+            Dim shown As List(Of ucDayStrip) = Strips(h)
             Find(Of Button)(frm, "btnWeekVooruit").PerformClick()
+            Assert.True(shown.All(Function(s) s.IsDisposed)) ' the rebuild releases the old strips
             Assert.Equal(Today.AddDays(7), dtp.Value.Date)
             Find(Of Button)(frm, "btnVandaag").PerformClick()
             ' F12 from the host: the day view, "Algemeen" and one column per plannable mechanic.
@@ -140,6 +142,13 @@ Public Class PlanningModuleTests
             Assert.True(Tiles(TodayStrip(h)).All(Function(t) CInt(t.Tag) = -1))
             Assert.Contains("APK keuring", Tiles(TodayStrip(h)).Select(Function(t) t.Titel))
             Assert.DoesNotContain("87-GZ-NP", Tiles(TodayStrip(h)).Select(Function(t) t.Titel))
+            ' Three activities of ten hours on a Saturday add up to 30 hours, not to a time of day.
+            Dim saturday As Date = Today.AddDays(13 - Today.DayOfWeek)
+            For i As Integer = 1 To 3
+                Db.Scalar("INSERT INTO PlanningAfspraak (pa_Filiaal, pa_Werkordernr, pa_Activiteitnr, pa_StartTijd, pa_TijdsDuur, pa_HerhalingID, pa_Opmerking) VALUES (1, 0, 1, @p0, 600, 0, '')", saturday.AddHours(7))
+            Next
+            Find(Of DateTimePicker)(Board(h), "dtpBegindatumPeriode").Value = saturday
+            Assert.Equal("30:00", Find(Of Label)(Strips(h).Single(Function(s) s.currentDate.Date = saturday), "lblUren").Text)
         End Using
     End Sub
 
@@ -193,6 +202,14 @@ Public Class PlanningModuleTests
             CType(h.Control, iucPlanningsModule).VB6_AddAppointment(Today.AddDays(3), -1, -1, 20, "Zonder werkorder")
             Dim id As Object = Db.Scalar("SELECT MAX(pa_AfspraakID) FROM PlanningAfspraak WHERE pa_Opmerking = 'Zonder werkorder'")
             Assert.Contains("Nieuwe werkorder voor afspraak " & CStr(id), texts.Single())
+            ' The same from the button of a column in the per-user day view (F12), here "Algemeen".
+            OnAfspraak(Sub(f)
+                           AnswerMsgBox(DialogResult.OK, texts)
+                           PressF(f, 8)
+                       End Sub)
+            CType(h.Control, iucPlanningsModule).VB6_FKeyPressed(12)
+            Find(Of Button)(Strips(h)(0), "btnAdd").PerformClick()
+            Assert.Contains("Nieuwe werkorder voor afspraak " & CStr(Db.Scalar("SELECT MAX(pa_AfspraakID) FROM PlanningAfspraak")), texts.Last())
         End Using
     End Sub
 

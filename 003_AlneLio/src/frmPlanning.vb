@@ -218,7 +218,12 @@ Public Class frmPlanning
 
             Dim startOfWeek As Date = FindStartofWeek(selectedDate)
 
+            ' The old strips are disposed, so their window handles and tiles go with them.
+            Dim oldStrips As Control() = Me.flpDagen.Controls.Cast(Of Control)().ToArray()
             Me.flpDagen.Controls.Clear()
+            For Each oldStrip As Control In oldStrips
+                oldStrip.Dispose()
+            Next
 
             Select Case Period
                 Case 1
@@ -358,6 +363,9 @@ Public Class frmPlanning
                 End If
             Else
                 Dim ret As frmAfspraak.ReturnValue = .ShowDialog(Me, -1, [Date], -1, UserID, -1, "", "")
+                If ret.AddWerkorder AndAlso ret.AfspraakID <> -1 Then
+                    RaiseEvent AddWerkorder(ret.AfspraakID)
+                End If
             End If
 
             .Dispose()

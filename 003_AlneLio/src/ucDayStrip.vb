@@ -243,9 +243,9 @@ Public Class ucDayStrip
 
             If AantalUren > 0 Then
                 lblAantalAfspraken.Text = AantalUren.ToString
-                ' The sum is shown as a time of day starting from midnight, e.g. 150 minutes gives
-                ' "02:30"; 24 hours or more wraps, so 1500 minutes shows "01:00".
-                lblUren.Text = (New Date).AddMinutes(totaalAantalMinuten).ToString("HH:mm")
+                ' The sum is shown as hours and minutes, e.g. 150 minutes gives "02:30" and 1500
+                ' minutes "25:00".
+                lblUren.Text = String.Format("{0:00}:{1:00}", totaalAantalMinuten \ 60, totaalAantalMinuten Mod 60)
             Else
                 lblAantalAfspraken.Text = "Geen"
                 lblUren.Text = "-"
