@@ -101,10 +101,13 @@ Public Class frmOnderhoud
     Private Function CreateImage(ByVal Color As Color) As Bitmap
         Dim img As New Bitmap(16, 16)
         Dim g As Graphics = Graphics.FromImage(img)
-        g.FillRectangle(New SolidBrush(Color), 0, 0, 16, 16)
+        Dim b As New SolidBrush(Color)
+        g.FillRectangle(b, 0, 0, 16, 16)
         ' The outline is drawn with width and height 15 because the pen covers both end pixels,
         ' giving a border around the full 16 by 16 image.
         g.DrawRectangle(Pens.Black, 0, 0, 15, 15)
+        b.Dispose()
+        g.Dispose()
         Return img
     End Function
 

@@ -324,12 +324,14 @@ Public Class frmPlanning
     End Sub
 
     ''' <summary>
-    ''' Sunday has DayOfWeek 0, so it is returned unchanged. Other days go back to Monday, e.g.
-    ''' Wednesday (3) moves 1 - 3 = -2 days.
+    ''' Days go back to the Monday of their week, e.g. Wednesday (3) moves 1 - 3 = -2 days. Sunday
+    ''' has DayOfWeek 0 and ends the week, so it moves back 6 days.
     ''' </summary>
     Private Function FindStartofWeek(ByVal selectedDate As Date)
         If selectedDate.DayOfWeek > DayOfWeek.Monday Then
             Return DateAdd(DateInterval.Day, DayOfWeek.Monday - selectedDate.DayOfWeek, selectedDate)
+        ElseIf selectedDate.DayOfWeek = DayOfWeek.Sunday Then
+            Return DateAdd(DateInterval.Day, -6, selectedDate)
         Else
             Return selectedDate
         End If

@@ -19,6 +19,10 @@ Public Class ucAppointment
     Dim m_Opmerking As String
     Dim m_BackgroundColor As Color = Me.BackColor
     Dim m_IsHilited As Boolean
+    ' The paint fonts are made once and shared by all tiles.
+    Shared ReadOnly m_TitelFont As New Font("Microsoft Sans Serif", 8.25, FontStyle.Bold)
+    Shared ReadOnly m_TijdFont As New Font("Microsoft Sans Serif", 8.25, FontStyle.Regular)
+    Shared ReadOnly m_LabelFont As New Font("Microsoft Sans Serif", 6.5, FontStyle.Regular, GraphicsUnit.Point)
     Public Property AfspraakID() As Integer
         Get
             Return m_ID
@@ -169,19 +173,19 @@ Public Class ucAppointment
 
             If Me.m_IsHilited Then
                 ' A red title marks the hovered tile; otherwise the title is RoyalBlue.
-                .DrawString(Me.m_Titel, New Font("Microsoft Sans Serif", 8.25, FontStyle.Bold), Brushes.Red, 2, 2)
+                .DrawString(Me.m_Titel, m_TitelFont, Brushes.Red, 2, 2)
             Else
-                .DrawString(Me.m_Titel, New Font("Microsoft Sans Serif", 8.25, FontStyle.Bold), Brushes.RoyalBlue, 2, 2)
+                .DrawString(Me.m_Titel, m_TitelFont, Brushes.RoyalBlue, 2, 2)
             End If
 
             
 
             'Tijd
-            .DrawString(Me.m_FromDate.ToString("HH:mm") + "-" + Me.m_ToDate.ToString("HH:mm"), New Font("Microsoft Sans Serif", 8.25, FontStyle.Regular), Brushes.RoyalBlue, Me.Width - e.Graphics.MeasureString(Me.m_FromDate.ToString("hh:MM") + "-" + Me.m_ToDate.ToString("hh:MM"), New Font("Microsoft Sans Serif", 8.25, FontStyle.Regular)).Width, 2)
+            .DrawString(Me.m_FromDate.ToString("HH:mm") + "-" + Me.m_ToDate.ToString("HH:mm"), m_TijdFont, Brushes.RoyalBlue, Me.Width - e.Graphics.MeasureString(Me.m_FromDate.ToString("HH:mm") + "-" + Me.m_ToDate.ToString("HH:mm"), m_TijdFont).Width, 2)
             'Boven
-            .DrawString(Me.m_Tekst1, New Font("Microsoft Sans Serif", 6.5, FontStyle.Regular, GraphicsUnit.Point), Brushes.Black, 2, 16)
+            .DrawString(Me.m_Tekst1, m_LabelFont, Brushes.Black, 2, 16)
             'Middel
-            .DrawString(Me.m_Tekst2, New Font("Microsoft Sans Serif", 6.5, FontStyle.Regular, GraphicsUnit.Point), Brushes.Black, 2, 26)
+            .DrawString(Me.m_Tekst2, m_LabelFont, Brushes.Black, 2, 26)
 
         End With
     End Sub
