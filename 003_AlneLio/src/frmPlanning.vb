@@ -218,7 +218,12 @@ Public Class frmPlanning
 
             Dim startOfWeek As Date = FindStartofWeek(selectedDate)
 
+            ' The old strips are disposed, so their window handles and tiles go with them.
+            Dim oldStrips As Control() = Me.flpDagen.Controls.Cast(Of Control)().ToArray()
             Me.flpDagen.Controls.Clear()
+            For Each oldStrip As Control In oldStrips
+                oldStrip.Dispose()
+            Next
 
             Select Case Period
                 Case 1
@@ -319,12 +324,14 @@ Public Class frmPlanning
     End Sub
 
     ''' <summary>
-    ''' Sunday has DayOfWeek 0, so it is returned unchanged. Other days go back to Monday, e.g.
-    ''' Wednesday (3) moves 1 - 3 = -2 days.
+    ''' Days go back to the Monday of their week, e.g. Wednesday (3) moves 1 - 3 = -2 days. Sunday
+    ''' has DayOfWeek 0 and ends the week, so it moves back 6 days.
     ''' </summary>
     Private Function FindStartofWeek(ByVal selectedDate As Date)
         If selectedDate.DayOfWeek > DayOfWeek.Monday Then
             Return DateAdd(DateInterval.Day, DayOfWeek.Monday - selectedDate.DayOfWeek, selectedDate)
+        ElseIf selectedDate.DayOfWeek = DayOfWeek.Sunday Then
+            Return DateAdd(DateInterval.Day, -6, selectedDate)
         Else
             Return selectedDate
         End If
@@ -358,6 +365,9 @@ Public Class frmPlanning
                 End If
             Else
                 Dim ret As frmAfspraak.ReturnValue = .ShowDialog(Me, -1, [Date], -1, UserID, -1, "", "")
+                If ret.AddWerkorder AndAlso ret.AfspraakID <> -1 Then
+                    RaiseEvent AddWerkorder(ret.AfspraakID)
+                End If
             End If
 
             .Dispose()
