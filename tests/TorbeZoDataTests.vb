@@ -224,11 +224,11 @@ Public Class TorbeZoDataTests
         Assert.Equal("c_RECORD_GEWIJZIGD", Assert.Throws(Of Exception)(Function() ds.Update()).Message)
         Assert.Equal("Ander", Cell("SELECT pact_Omschrijving FROM PlanningActiviteit WHERE pact_Naam = 'C'"))
 
-        Dim id = ds.GetNewIdent("PlanningActiviteit", "pact_ActiviteitID", "pact_Naam", "'E'")
-        Assert.Equal(id, CInt(Cell("SELECT pact_ActiviteitID FROM PlanningActiviteit WHERE pact_Naam = 'E'")))
+        Dim id = ds.GetNewIdent("PlanningActiviteit", "pact_ActiviteitID", "pact_Naam", "E's")
+        Assert.Equal(id, CInt(Cell("SELECT pact_ActiviteitID FROM PlanningActiviteit WHERE pact_Naam = 'E''s'")))
         Assert.Equal(5, id)
-        Assert.True(ds.Execute("DELETE FROM PlanningActiviteit WHERE pact_Naam = 'E'"))
-        Assert.False(ds.Execute("DELETE FROM PlanningActiviteit WHERE pact_Naam = 'E'"))
+        Assert.True(ds.Execute("DELETE FROM PlanningActiviteit WHERE pact_Naam = 'E''s'"))
+        Assert.False(ds.Execute("DELETE FROM PlanningActiviteit WHERE pact_Naam = 'E''s'"))
 
         ds.OpenTable("SELECT pact_Naam, pact_Omschrijving FROM PlanningActiviteit ORDER BY pact_Naam", "Act", True)
         Dim file = IO.Path.GetTempFileName()
@@ -240,11 +240,28 @@ Public Class TorbeZoDataTests
 
         Using cmd As New SqlCommand("SELECT pact_Naam FROM PlanningActiviteit WHERE pact_Absentie = 1", con.SqlConnection)
             Using reader = cmd.ExecuteReader()
-                ds.AddDataSqlDataReader(reader, "Lezer")
+                geladen.AddDataSqlDataReader(reader, "Lezer")
             End Using
         End Using
-        Assert.Equal("D", ds("Lezer").Rows(0)(0))
-        Assert.Equal(1, ds.Ds.Tables.Count)
+        Assert.Equal("D", geladen("Lezer").Rows(0)(0))
+        Assert.Equal(1, geladen.Ds.Tables.Count)
+        Assert.Equal(1, geladen.Count())
+
+        ' A table opened hierarchically beside the first leaves Update to the first one's adapter, and
+        ' closing it leaves a single table again; a further table without rows leaves several.
+        con.Execute("INSERT INTO Gebruikers (gebr_UserId, gebr_Naam, gebr_Planbaar) VALUES (1, 'Jan', 1)")
+        ds.OpenTable("SELECT * FROM PlanningActiviteit WHERE pact_Naam = 'A'", "A", True)
+        Assert.True(ds.OpenTable("SELECT * FROM Gebruikers", "B", False, True))
+        Assert.Equal(ALDETOR_DataSet.AtlDsState.MultiTableHierarchical, ds.State)
+        ds("A").Rows(0)("pact_Omschrijving") = "Hoofd"
+        Assert.True(ds.Update())
+        Assert.Equal("Hoofd", Cell("SELECT pact_Omschrijving FROM PlanningActiviteit WHERE pact_Naam = 'A'"))
+        ds.CloseTable("B")
+        Assert.Equal("A", ds.Row()("pact_Naam"))
+        ds.OpenTable("SELECT * FROM Gebruikers WHERE gebr_UserId = 9", "C")
+        Assert.Equal(ALDETOR_DataSet.AtlDsState.MultiTable, ds.State)
+        ds.OpenTable("SELECT * FROM Gebruikers WHERE gebr_UserId = 9", "C", True)
+        Assert.True(ds.EOF() And ds.BOF())
         con.CloseConnection()
     End Sub
 

@@ -109,7 +109,7 @@ Public Class ALDETOR_DataSet : Implements IDisposable
             Throw New Exception("Error: No EOF information available. There are multi or no tables existing in the dataset.")
         Else
             If Me.m_Ds.Tables(0).Rows.Count = 0 Then
-                EOF = False
+                EOF = True
             Else
                 EOF = (Me.iRowPointer = Me.m_Ds.Tables(0).Rows.Count + 1)
             End If
@@ -120,7 +120,7 @@ Public Class ALDETOR_DataSet : Implements IDisposable
             Throw New Exception("Error: No EOF information available. There are multi or no tables existing in the dataset.")
         Else
             If Me.m_Ds.Tables(0).Rows.Count = 0 Then
-                BOF = False
+                BOF = True
             Else
                 BOF = (Me.iRowPointer = 0)
             End If
@@ -147,7 +147,7 @@ Public Class ALDETOR_DataSet : Implements IDisposable
         If m_Connection Is Nothing Then
             Throw New Exception("Error in ALDETOR_Dataset. Not instantiated with a valid connection.")
         Else
-            OpenTable = Me.OpenTable(pSql, Me.m_Connection, pTableName, pClearAll)
+            OpenTable = Me.OpenTable(pSql, Me.m_Connection, pTableName, pClearAll, Hierarchical)
         End If
 
     End Function
@@ -189,11 +189,13 @@ Public Class ALDETOR_DataSet : Implements IDisposable
                     Next
                 Next
                 ALDETOR_Algemeen.AddStr(sErrorMsg, result2)
-                ALDETOR_Algemeen.AddStr(sErrorMsg, m_Sd.UpdateCommand.CommandText)
-                ALDETOR_Algemeen.AddStr(sErrorMsg, "")
-                For Each par As SqlParameter In m_Sd.UpdateCommand.Parameters
-                    ALDETOR_Algemeen.AddStr(sErrorMsg, par.ParameterName & ": " & par.Value.ToString)
-                Next
+                If m_Sd.UpdateCommand IsNot Nothing Then
+                    ALDETOR_Algemeen.AddStr(sErrorMsg, m_Sd.UpdateCommand.CommandText)
+                    ALDETOR_Algemeen.AddStr(sErrorMsg, "")
+                    For Each par As SqlParameter In m_Sd.UpdateCommand.Parameters
+                        ALDETOR_Algemeen.AddStr(sErrorMsg, par.ParameterName & ": " & par.Value.ToString)
+                    Next
+                End If
                 ALDETOR_Algemeen.AddStr(sErrorMsg, "")
                 Throw New Exception("SqlException", ex)
             Catch ex As System.Data.DataException
@@ -206,11 +208,13 @@ Public Class ALDETOR_DataSet : Implements IDisposable
                     Next
                 Next
                 ALDETOR_Algemeen.AddStr(sErrorMsg, result2)
-                ALDETOR_Algemeen.AddStr(sErrorMsg, m_Sd.UpdateCommand.CommandText)
-                ALDETOR_Algemeen.AddStr(sErrorMsg, "")
-                For Each par As SqlParameter In m_Sd.UpdateCommand.Parameters
-                    ALDETOR_Algemeen.AddStr(sErrorMsg, par.ParameterName & ": " & par.Value.ToString)
-                Next
+                If m_Sd.UpdateCommand IsNot Nothing Then
+                    ALDETOR_Algemeen.AddStr(sErrorMsg, m_Sd.UpdateCommand.CommandText)
+                    ALDETOR_Algemeen.AddStr(sErrorMsg, "")
+                    For Each par As SqlParameter In m_Sd.UpdateCommand.Parameters
+                        ALDETOR_Algemeen.AddStr(sErrorMsg, par.ParameterName & ": " & par.Value.ToString)
+                    Next
+                End If
                 ALDETOR_Algemeen.AddStr(sErrorMsg, "")
                 Throw New Exception(ex.Message, ex)
             Catch ex As System.Data.SqlTypes.SqlTypeException
@@ -223,11 +227,13 @@ Public Class ALDETOR_DataSet : Implements IDisposable
                     Next
                 Next
                 ALDETOR_Algemeen.AddStr(sErrorMsg, result2)
-                ALDETOR_Algemeen.AddStr(sErrorMsg, m_Sd.UpdateCommand.CommandText)
-                ALDETOR_Algemeen.AddStr(sErrorMsg, "")
-                For Each par As SqlParameter In m_Sd.UpdateCommand.Parameters
-                    ALDETOR_Algemeen.AddStr(sErrorMsg, par.ParameterName & ": " & par.Value.ToString)
-                Next
+                If m_Sd.UpdateCommand IsNot Nothing Then
+                    ALDETOR_Algemeen.AddStr(sErrorMsg, m_Sd.UpdateCommand.CommandText)
+                    ALDETOR_Algemeen.AddStr(sErrorMsg, "")
+                    For Each par As SqlParameter In m_Sd.UpdateCommand.Parameters
+                        ALDETOR_Algemeen.AddStr(sErrorMsg, par.ParameterName & ": " & par.Value.ToString)
+                    Next
+                End If
                 ALDETOR_Algemeen.AddStr(sErrorMsg, "")
                 Throw New Exception(ex.Message, ex)
             Catch ex As Exception
@@ -265,7 +271,7 @@ Public Class ALDETOR_DataSet : Implements IDisposable
                 If Ds.Tables.Count = 0 Then
                     State = AtlDsState.NoTables
                 ElseIf Ds.Tables.Count = 1 Then
-                    State = AtlDsState.MultiTable
+                    State = AtlDsState.SingleTable
                 End If
             Else
                 Throw New Exception("Table " & pTablename & " can't be removed")
@@ -369,6 +375,7 @@ Public Class ALDETOR_DataSet : Implements IDisposable
         rsData.TableName = pTableName
         m_Ds.Tables.Clear()
         m_Ds.Tables.Add(rsData)
+        State = AtlDsState.ReadonlySingleTable
     End Sub
 
     Public Property State() As AtlDsState
@@ -402,7 +409,7 @@ Public Class ALDETOR_DataSet : Implements IDisposable
         Try
             Dim Sql As String = ""
             ALDETOR_Algemeen.AddStr(Sql, "Begin Transaction")
-            ALDETOR_Algemeen.AddStr(Sql, "INSERT INTO " & pTableName & " (" & pField & ") VALUES (" & pValue & ")")
+            ALDETOR_Algemeen.AddStr(Sql, "INSERT INTO " & pTableName & " (" & pField & ") VALUES (@Value)")
             ALDETOR_Algemeen.AddStr(Sql, "SET @Identity = SCOPE_IDENTITY()")
             ALDETOR_Algemeen.AddStr(Sql, "Commit")
 
@@ -412,6 +419,7 @@ Public Class ALDETOR_DataSet : Implements IDisposable
             End If
             cmd.CommandType = CommandType.Text
             cmd.Connection = m_Connection.SqlConnection
+            cmd.Parameters.AddWithValue("@Value", pValue)
             Dim par As SqlParameter = cmd.Parameters.Add("@Identity", SqlDbType.Int, 0, pIdentityField)
             par.Direction = ParameterDirection.Output
             Dim i As Integer = cmd.ExecuteNonQuery
@@ -457,10 +465,12 @@ Public Class ALDETOR_DataSet : Implements IDisposable
         Using reader As XmlReader = XmlReader.Create(pFileNameInclPath, settings)
             Me.m_Ds.ReadXml(reader, XmlReadMode.Auto)
         End Using
+        LoadFromFile = True
     End Function
 
     Public Function SaveToFile(ByVal pFileNameInclPath As String) As Boolean
         Me.m_Ds.WriteXml(pFileNameInclPath, XmlWriteMode.WriteSchema)
+        SaveToFile = True
     End Function
 #End Region
 
@@ -492,7 +502,7 @@ Public Class ALDETOR_DataSet : Implements IDisposable
                 State = AtlDsState.MultiTable
             End If
         End If
-        If Not Me.Ds.Tables.Contains(pTableName) And Not (State = AtlDsState.MultiTableHierarchical And Me.Ds.Tables.Count > 1) Then
+        If Not Me.Ds.Tables.Contains(pTableName) And Not (State = AtlDsState.MultiTableHierarchical And Me.Ds.Tables.Count >= 1) Then
 
             Me.m_Sd = New SqlDataAdapter(pSql, pCon.SqlConnection)
             Dim cb As New SqlCommandBuilder(Me.m_Sd)
@@ -540,7 +550,7 @@ Public Class ALDETOR_DataSet : Implements IDisposable
                     If Me.Ds.Tables.Count = 1 Then
                         State = AtlDsState.SingleTableNoRecords
                     Else
-                        State = AtlDsState.NoTables
+                        State = AtlDsState.MultiTable
                     End If
                 End If
 
@@ -555,8 +565,10 @@ Public Class ALDETOR_DataSet : Implements IDisposable
 
             'Add a second table a relation will be added external af external by adding externally to the dataset.relations collection.
             'The datatable will NOT be added to the dataadapter.
-            Dim dt As DataTable = ALDETOR_Algemeen.BuildDataTable(pSql, m_Connection, False)
+            Dim dt As DataTable = ALDETOR_Algemeen.BuildDataTable(pSql, m_Connection, True)
+            dt.TableName = pTableName
             Me.Ds.Tables.Add(dt)
+            m_OpenTable = dt.Rows.Count > 0
         End If
     End Function
 #End Region
