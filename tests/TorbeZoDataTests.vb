@@ -88,6 +88,7 @@ Public Class TorbeZoDataTests
         ins.AddSqlParameter("@a", True)
         ins.SetCommandTimeout(5)
         Assert.Equal(1, ins.ExecuteNonQuery())
+        Assert.Equal(1, ins.ExecuteNonQuery()) ' a command runs again with the same parameters
 
         ins = factory.CreateCommand("INSERT INTO WerkOrderHeader (woh_Filiaalnr, woh_Ordernr, woh_Orderdatum, woh_Faktuurkorting, woh_Kenteken) VALUES (@f, 7, @d, @k, @p)")
         ins.AddSqlParameter("@f", 2)
@@ -100,6 +101,7 @@ Public Class TorbeZoDataTests
         sel.AddSqlParameter("@a", True)
         Dim dt = sel.GetDataTable()
         Assert.Equal("APK|Keuring|True", String.Join("|", dt.Rows(0).ItemArray))
+        Assert.Equal(2, sel.GetDataTable().Rows.Count)
 
         sel = factory.CreateCommand("SELECT woh_Ordernr, woh_Faktuurkorting, woh_Kenteken FROM WerkOrderHeader WHERE woh_Filiaalnr = @f AND woh_Orderdatum = @d")
         sel.AddSqlParameter("@f", 2)

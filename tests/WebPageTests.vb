@@ -23,6 +23,16 @@ Public Class WebPageTests
             Assert.Contains("<body onLoad=""showExample();"">", html)
             Assert.Matches("<head>(?s:.*)<script language=""javascript"" src=""example.js""></script></head>", html)
             Assert.Contains("GetNumericParameterValue(""id""): 42<", html)
+            ' The same page in a folder with a dot in its name.
+            Dim dotted = IO.Path.Combine(root.FullName, "examples", "WebPage", "v1.0")
+            IO.Directory.CreateDirectory(dotted)
+            IO.File.Copy(IO.Path.Combine(root.FullName, "examples", "WebPage", "Default.aspx"), IO.Path.Combine(dotted, "Default.aspx"), True)
+            Try
+                html = New Net.WebClient().DownloadString($"http://127.0.0.1:{port}/v1.0/Default.aspx")
+            Finally
+                IO.Directory.Delete(dotted, True)
+            End Try
+            Assert.Contains("ShortScriptName: Default<", html)
         Finally
             xsp.Kill()
             xsp.WaitForExit()

@@ -163,6 +163,7 @@ Public Class AttSqlCommand
 
             Return sqlCommand.ExecuteNonQuery
         Finally
+            sqlCommand.Parameters.Clear()
             sqlConnection.Close()
             sqlConnection.Dispose()
         End Try
@@ -199,6 +200,7 @@ Public Class AttSqlCommand
             sqlAdapter.Fill(dataTable)
             Return dataTable
         Finally
+            sqlCommand.Parameters.Clear()
             sqlConnection.Close()
             sqlConnection.Dispose()
         End Try

@@ -41,8 +41,8 @@ Public Class AttWebPage
         Get
             Dim script As String
             script = Me.ScriptName
-            If (script.IndexOf(".") >= 0) Then
-                script = script.Substring(0, Me.ScriptName.IndexOf("."))
+            If (script.IndexOf(".", script.LastIndexOf("/") + 1) >= 0) Then
+                script = script.Substring(0, script.IndexOf(".", script.LastIndexOf("/") + 1))
             End If
             If (script.IndexOf("/") >= 0) Then
                 script = script.Substring(Me.ScriptName.LastIndexOf("/") + 1)

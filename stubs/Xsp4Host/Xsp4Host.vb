@@ -91,6 +91,20 @@ Friend Class WorkerRequest
     Public Overrides Function GetHttpVerbName() As String
         Return verb
     End Function
+    ' The whole path names the page, as in xsp4 (SimpleWorkerRequest would take all after its first
+    ' folder as path info, so pages in folders were not found).
+    Public Overrides Function GetUriPath() As String
+        Return path
+    End Function
+    Public Overrides Function GetFilePath() As String
+        Return path
+    End Function
+    Public Overrides Function GetPathInfo() As String
+        Return ""
+    End Function
+    Public Overrides Function GetFilePathTranslated() As String
+        Return IO.Path.Combine(HttpRuntime.AppDomainAppPath, path.TrimStart("/"c))
+    End Function
     Public Overrides Function GetLocalPort() As Integer
         Return port
     End Function

@@ -26,7 +26,7 @@ Public Class ALDETOR_Algemeen
     ''' <param name="pSql">String, die de Select-statement bevat</param>
     ''' <param name="pConnection">ALDETOR_DBConnection</param>
     ''' <returns> Datarow</returns>
-    Public Overloads Shared Function BuildDataRow(ByVal pSql As String, Optional ByVal pConnection As ALDETOR_DBConnection = Nothing) As DataRow
+    Public Overloads Shared Function BuildDataRow(ByVal pSql As String, ByVal pConnection As ALDETOR_DBConnection) As DataRow
 
         Dim ds As New System.Data.DataSet()
 
@@ -75,7 +75,7 @@ Public Class ALDETOR_Algemeen
     ''' <param name="pConnection">ALDETOR_DBConnection</param>
     ''' <param name="pGiveEmptyDataTable">Wanneer true wordt een lege datatable gegeven</param>
     ''' <returns>DataTable</returns>
-    Public Overloads Shared Function BuildDataTable(ByVal pSql As String, Optional ByVal pConnection As ALDETOR_DBConnection = Nothing, Optional ByVal pGiveEmptyDataTable As Boolean = False) As DataTable
+    Public Overloads Shared Function BuildDataTable(ByVal pSql As String, ByVal pConnection As ALDETOR_DBConnection, Optional ByVal pGiveEmptyDataTable As Boolean = False) As DataTable
 
         Dim dt As New System.Data.DataTable
 
