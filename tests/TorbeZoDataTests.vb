@@ -286,6 +286,7 @@ Public Class TorbeZoDataTests
         AddSetting("OrderHeader", "ohh_Klantnaam", als:="Relaties,rel_Naam", omschrijving:="Klant")
         AddSetting("WerkOrderHeader", "woh_Kenteken", als:="Relaties,rel_Naam")
         AddSetting("STNDLijst", "lst_Naam")
+        AddSetting("WerkOrderHeader", "woh_Ordernr", als:="Leeg,leeg_Veld", omschrijving:="Order")
         Dim con = Open()
         Dim c As New ALDETOR_Constanten(con)
         c.Prepare()
@@ -296,6 +297,7 @@ Public Class TorbeZoDataTests
         Assert.Equal("ohh_Klantnaam|Klant|30|4|Naam van de relatie", String.Join("|", klant.VeldNaam, klant.Omschrijving, klant.MaxLength, klant.A_TextStyle, klant.ToolTip))
         ' A table outside Prepare's list is read on first use.
         Assert.Equal("Naam", c("WerkOrderHeader")("woh_Kenteken").Omschrijving)
+        Assert.Equal("Order", c("WerkOrderHeader")("woh_Ordernr").Omschrijving) ' Leeg has no settings
         Assert.Null(c("STNDLijst"))
         Assert.Null(c("PlanningActiviteit"))
 
@@ -323,15 +325,24 @@ Public Class TorbeZoDataTests
         user = Answer(".", "type --delay 20 " & file & ";key Return", ".", "key Return")
         c.LoadFromFile()
         user.Join()
-        IO.File.Delete(file)
         Dim rows = BuildDataTable("SELECT cs_VeldNaam, cs_Omschrijving, cs_MaxLength, cs_AlsVeldnaam FROM CConstanten ORDER BY cs_VeldNaam", con)
         Assert.Equal("ohh_Klantnaam::0:Relaties,rel_Naam|rel_Naam:Naam:30:", String.Join("|", rows.Rows.Cast(Of DataRow).Select(Function(r) String.Join(":", r.ItemArray))))
+
+        ' A file whose rows lack columns of the table is not loaded, and the settings stay.
+        IO.File.WriteAllText(file, "<NewDataSet><CConstanten><cs_DatabaseNaam>ATLEp_Development</cs_DatabaseNaam><cs_TabelNaam>Relaties</cs_TabelNaam><cs_VeldNaam>rel_Plaats</cs_VeldNaam></CConstanten></NewDataSet>")
+        user = Answer(".", "type --delay 20 " & file & ";key Return")
+        Assert.ThrowsAny(Of Exception)(Sub() c.LoadFromFile())
+        user.Join()
+        IO.File.Delete(file)
+        Assert.Equal(2, CInt(Cell("SELECT COUNT(*) FROM CConstanten")))
         con.CloseConnection()
     End Sub
 
     <Fact>
     Public Sub VulTabelConstantenAddsARowForEveryColumnWithoutOne()
         AddSetting("PlanningActiviteit", "pact_Naam", omschrijving:="Eigen")
+        Sql("CREATE TABLE Bijlage (bijl_ID int IDENTITY(1,1) NOT NULL PRIMARY KEY, bijl_Naam varchar(40) NOT NULL, bijl_Inhoud varbinary(4000) NULL)").ExecuteNonQuery()
+        Sql("CREATE TABLE Teller (tel_ID int IDENTITY(1,1) NOT NULL PRIMARY KEY, TmsUpdate datetime NULL)").ExecuteNonQuery()
         Dim con = Open()
         Dim c As New ALDETOR_Constanten(con)
         ' "No" (the default button) leaves the settings as they are.
@@ -350,6 +361,9 @@ Public Class TorbeZoDataTests
         Assert.Equal("woh_Faktuurkorting:15:11:2:1|woh_GeplandeTijd:7:5:0:1|woh_Orderdatum:16:10:0:2",
                      String.Join("|", rows.Rows.Cast(Of DataRow).OrderBy(Function(r) r(0)).Select(Function(r) String.Join(":", r.ItemArray))))
         Assert.Equal(0, CInt(Cell("SELECT COUNT(*) FROM CConstanten WHERE cs_TabelNaam = 'View_PlanningAfspraak'")))
+        ' A binary column gets no row, nor does a table with only an identity and a TMS column.
+        Assert.Equal("bijl_Naam", Cell("SELECT cs_VeldNaam FROM CConstanten WHERE cs_TabelNaam IN ('Bijlage', 'Teller')"))
+        Assert.Equal(1, CInt(Cell("SELECT COUNT(*) FROM CConstanten WHERE cs_TabelNaam IN ('Bijlage', 'Teller')")))
         con.CloseConnection()
     End Sub
 End Class

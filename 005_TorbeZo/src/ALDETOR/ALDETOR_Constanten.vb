@@ -164,16 +164,24 @@ Public Class ALDETOR_Constanten
         ' An empty file leaves CConstanten untouched.
         If Dset.Tables(0).Rows.Count > 0 Then
 
-            ' All existing settings are deleted before the file rows are inserted. These are
-            ' separate statements, so a failing Update leaves only the rows inserted so far.
-            m_Connection.Execute("delete from CCOnstanten", Nothing)
+            ' All existing settings are deleted before the file rows are inserted, in one
+            ' transaction, so a failing Update leaves the settings as they were.
+            m_Connection.BeginTransaction()
+            Try
+                m_Connection.Execute("delete from CCOnstanten", Nothing)
 
-            da = New SqlClient.SqlDataAdapter("Select * From CConstanten", m_Connection.SqlConnection)
-            cb = New SqlClient.SqlCommandBuilder(da)
-            da.MissingSchemaAction = MissingSchemaAction.AddWithKey
-            ' Rows read from XML are in the Added state, so Update sends an INSERT for each one
-            ' through the command builder.
-            da.Update(Dset.Ds, Dset.Tables(0).TableName)
+                da = New SqlClient.SqlDataAdapter("Select * From CConstanten", m_Connection.SqlConnection)
+                da.SelectCommand.Transaction = m_Connection.Transaction
+                cb = New SqlClient.SqlCommandBuilder(da)
+                da.MissingSchemaAction = MissingSchemaAction.AddWithKey
+                ' Rows read from XML are in the Added state, so Update sends an INSERT for each one
+                ' through the command builder.
+                da.Update(Dset.Ds, Dset.Tables(0).TableName)
+                m_Connection.Commit()
+            Catch
+                m_Connection.RollBack()
+                Throw
+            End Try
         End If
 
         If Err.Number <> 0 Then
@@ -273,7 +281,7 @@ Public Class ALDETOR_Constanten
             ' kept as the inner one.
             Throw New Exception("Error in ALDETOR_DataSet during fill." & Chr(13) & Chr(10) & ex.Number & ", " & ex.Message, ex)
         Finally
-            da.Close()
+            If da IsNot Nothing Then da.Close()
         End Try
 
         ' With no rows, no entry is added to m_Constanten and the function returns False.
@@ -288,9 +296,10 @@ Public Class ALDETOR_Constanten
                     ' Check if special constantindication
                     DatabaseName = Trim(CStr(.Item("cs_AlsVeldnaam")))
 
-                    ' An empty cs_AlsVeldnaam means the row carries its own settings. Otherwise it
-                    ' names another entry as "table,field", and that entry's settings are copied.
-                    If DatabaseName = "" Then
+                    ' An empty cs_AlsVeldnaam, or one naming a table without settings, means the row
+                    ' carries its own settings. Otherwise it names another entry as "table,field",
+                    ' and that entry's settings are copied.
+                    If DatabaseName = "" OrElse Me.ConstantTable(Split(DatabaseName, ",")(0)) Is Nothing Then
                         ' no special constantindication so move data
                         'constant row
                         For Each Col In ds("Constanten").Columns
@@ -336,7 +345,7 @@ Public Class ALDETOR_Constanten
                             If Col.ColumnName <> "cs_DatabaseNaam" And _
                                 Col.ColumnName <> "cs_TabelNaam" And _
                                 Col.ColumnName <> "cs_VeldNaam" And _
-                                Col.ColumnName <> "cs_AlsVeldNaam" Then
+                                Col.ColumnName <> "cs_AlsVeldnaam" Then
 
                                 CallByName(constRow, Right(Col.ColumnName, Col.ColumnName.Length - 3), CallType.Let, CallByName(constItem, Right(Col.ColumnName, Col.ColumnName.Length - 3), CallType.Get))
                             End If
@@ -502,9 +511,9 @@ Public Class ALDETOR_Constanten
                     End With
                 Next
 
-                ' The trailing comma is dropped, so "'a','b'," becomes "('a','b')". At least one
-                ' column must have qualified, or Substring(0, -1) throws.
-                SqlTables = "(" + SqlTables.Substring(0, SqlTables.Length - 1) + ")"
+                ' An empty name closes the list, so "'a','b'," becomes "('a','b','')", and a table
+                ' without a qualifying column gives "('')".
+                SqlTables = "(" + SqlTables + "'')"
                 SqlCheck = "Select cs_TabelNaam, cs_Veldnaam from CConstanten "
                 ' This finds type 0 settings rows whose field no longer exists in the table. They
                 ' are collected in NotSaveMsg, except betm_Volgnr.
@@ -579,8 +588,9 @@ Public Class ALDETOR_Constanten
         DsetConst.OpenTable(Sql, "A", False, False)
 
         If DsetConst(0).Rows.Count < 1 Then
-            ' ohh_PDF never gets a settings row.
-            If pCol.ColumnName <> "ohh_PDF" Then
+            ' ohh_PDF never gets a settings row, nor does a column whose type has no TypeCode of its
+            ' own (binary, guid, time).
+            If pCol.ColumnName <> "ohh_PDF" And Type.GetTypeCode(pCol.DataType) <> TypeCode.Object Then
                 drConst = DsetConst(0).NewRow
                 drConst.Item("cs_DatabaseNaam") = DatabaseName
                 drConst.Item("cs_Tabelnaam") = TableName
@@ -592,8 +602,8 @@ Public Class ALDETOR_Constanten
                 ' start of the short name. For "System.Int32" that gives 7, and Substring(7, 12 -
                 ' 7) = "Int32".
                 typeString = typeString.Substring(InStrRev(typeString, ".", -1, CompareMethod.Binary), typeString.Length - InStrRev(typeString, ".", -1, CompareMethod.Binary))
-                ' The short name must be a TypeCode member name. Names such as "Guid" or "Byte[]"
-                ' make Enum.Parse throw.
+                ' The short name is a TypeCode member name: types such as Guid or Byte[] are
+                ' skipped above.
                 drConst.Item("cs_DataType") = CInt(System.Enum.Parse(typeTypeCode.GetType, typeString))
 
                 If System.Enum.GetName(typeTypeCode.GetType, drConst.Item("cs_DataType")) = typeTypeCode.Double.ToString _
@@ -630,13 +640,13 @@ Public Class ALDETOR_Constanten
 
                         ' The length is the digit count of the type's range: Int16 up to 32767
                         ' needs 5, and Byte up to 255 needs 3. Int32 gets 11, ten digits plus a
-                        ' sign, and Int64 gets 11 as well.
+                        ' sign, and Int64 gets 20, nineteen digits plus a sign.
                         If pCol.DataType.ToString = "System.Int16" Then
                             drConst.Item("cs_MaxLength") = 5
                         ElseIf pCol.DataType.ToString = "System.Int32" Then
                             drConst.Item("cs_MaxLength") = 11
                         ElseIf pCol.DataType.ToString = "System.Int64" Then
-                            drConst.Item("cs_MaxLength") = 11
+                            drConst.Item("cs_MaxLength") = 20
                         ElseIf pCol.DataType.ToString = "System.Byte" Then
                             drConst.Item("cs_MaxLength") = 3
                         End If
