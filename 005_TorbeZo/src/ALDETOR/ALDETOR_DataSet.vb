@@ -344,6 +344,7 @@ Public Class ALDETOR_DataSet : Implements IDisposable
             Me.State = AtlDsState.NoTables
 
         End If
+        AddTable = True
     End Function
 
     Public Sub AddDataSqlDataReader(ByVal pDr As SqlDataReader, ByVal pTableName As String)
