@@ -88,6 +88,7 @@ Public Class TorbeZoDataTests
         ins.AddSqlParameter("@a", True)
         ins.SetCommandTimeout(5)
         Assert.Equal(1, ins.ExecuteNonQuery())
+        Assert.Equal(1, ins.ExecuteNonQuery()) ' a command runs again with the same parameters
 
         ins = factory.CreateCommand("INSERT INTO WerkOrderHeader (woh_Filiaalnr, woh_Ordernr, woh_Orderdatum, woh_Faktuurkorting, woh_Kenteken) VALUES (@f, 7, @d, @k, @p)")
         ins.AddSqlParameter("@f", 2)
@@ -100,6 +101,7 @@ Public Class TorbeZoDataTests
         sel.AddSqlParameter("@a", True)
         Dim dt = sel.GetDataTable()
         Assert.Equal("APK|Keuring|True", String.Join("|", dt.Rows(0).ItemArray))
+        Assert.Equal(2, sel.GetDataTable().Rows.Count)
 
         sel = factory.CreateCommand("SELECT woh_Ordernr, woh_Faktuurkorting, woh_Kenteken FROM WerkOrderHeader WHERE woh_Filiaalnr = @f AND woh_Orderdatum = @d")
         sel.AddSqlParameter("@f", 2)
@@ -224,11 +226,11 @@ Public Class TorbeZoDataTests
         Assert.Equal("c_RECORD_GEWIJZIGD", Assert.Throws(Of Exception)(Function() ds.Update()).Message)
         Assert.Equal("Ander", Cell("SELECT pact_Omschrijving FROM PlanningActiviteit WHERE pact_Naam = 'C'"))
 
-        Dim id = ds.GetNewIdent("PlanningActiviteit", "pact_ActiviteitID", "pact_Naam", "'E'")
-        Assert.Equal(id, CInt(Cell("SELECT pact_ActiviteitID FROM PlanningActiviteit WHERE pact_Naam = 'E'")))
+        Dim id = ds.GetNewIdent("PlanningActiviteit", "pact_ActiviteitID", "pact_Naam", "E's")
+        Assert.Equal(id, CInt(Cell("SELECT pact_ActiviteitID FROM PlanningActiviteit WHERE pact_Naam = 'E''s'")))
         Assert.Equal(5, id)
-        Assert.True(ds.Execute("DELETE FROM PlanningActiviteit WHERE pact_Naam = 'E'"))
-        Assert.False(ds.Execute("DELETE FROM PlanningActiviteit WHERE pact_Naam = 'E'"))
+        Assert.True(ds.Execute("DELETE FROM PlanningActiviteit WHERE pact_Naam = 'E''s'"))
+        Assert.False(ds.Execute("DELETE FROM PlanningActiviteit WHERE pact_Naam = 'E''s'"))
 
         ds.OpenTable("SELECT pact_Naam, pact_Omschrijving FROM PlanningActiviteit ORDER BY pact_Naam", "Act", True)
         Dim file = IO.Path.GetTempFileName()
@@ -240,11 +242,28 @@ Public Class TorbeZoDataTests
 
         Using cmd As New SqlCommand("SELECT pact_Naam FROM PlanningActiviteit WHERE pact_Absentie = 1", con.SqlConnection)
             Using reader = cmd.ExecuteReader()
-                ds.AddDataSqlDataReader(reader, "Lezer")
+                geladen.AddDataSqlDataReader(reader, "Lezer")
             End Using
         End Using
-        Assert.Equal("D", ds("Lezer").Rows(0)(0))
-        Assert.Equal(1, ds.Ds.Tables.Count)
+        Assert.Equal("D", geladen("Lezer").Rows(0)(0))
+        Assert.Equal(1, geladen.Ds.Tables.Count)
+        Assert.Equal(1, geladen.Count())
+
+        ' A table opened hierarchically beside the first leaves Update to the first one's adapter, and
+        ' closing it leaves a single table again; a further table without rows leaves several.
+        con.Execute("INSERT INTO Gebruikers (gebr_UserId, gebr_Naam, gebr_Planbaar) VALUES (1, 'Jan', 1)")
+        ds.OpenTable("SELECT * FROM PlanningActiviteit WHERE pact_Naam = 'A'", "A", True)
+        Assert.True(ds.OpenTable("SELECT * FROM Gebruikers", "B", False, True))
+        Assert.Equal(ALDETOR_DataSet.AtlDsState.MultiTableHierarchical, ds.State)
+        ds("A").Rows(0)("pact_Omschrijving") = "Hoofd"
+        Assert.True(ds.Update())
+        Assert.Equal("Hoofd", Cell("SELECT pact_Omschrijving FROM PlanningActiviteit WHERE pact_Naam = 'A'"))
+        ds.CloseTable("B")
+        Assert.Equal("A", ds.Row()("pact_Naam"))
+        ds.OpenTable("SELECT * FROM Gebruikers WHERE gebr_UserId = 9", "C")
+        Assert.Equal(ALDETOR_DataSet.AtlDsState.MultiTable, ds.State)
+        ds.OpenTable("SELECT * FROM Gebruikers WHERE gebr_UserId = 9", "C", True)
+        Assert.True(ds.EOF() And ds.BOF())
         con.CloseConnection()
     End Sub
 
@@ -267,6 +286,7 @@ Public Class TorbeZoDataTests
         AddSetting("OrderHeader", "ohh_Klantnaam", als:="Relaties,rel_Naam", omschrijving:="Klant")
         AddSetting("WerkOrderHeader", "woh_Kenteken", als:="Relaties,rel_Naam")
         AddSetting("STNDLijst", "lst_Naam")
+        AddSetting("WerkOrderHeader", "woh_Ordernr", als:="Leeg,leeg_Veld", omschrijving:="Order")
         Dim con = Open()
         Dim c As New ALDETOR_Constanten(con)
         c.Prepare()
@@ -277,6 +297,7 @@ Public Class TorbeZoDataTests
         Assert.Equal("ohh_Klantnaam|Klant|30|4|Naam van de relatie", String.Join("|", klant.VeldNaam, klant.Omschrijving, klant.MaxLength, klant.A_TextStyle, klant.ToolTip))
         ' A table outside Prepare's list is read on first use.
         Assert.Equal("Naam", c("WerkOrderHeader")("woh_Kenteken").Omschrijving)
+        Assert.Equal("Order", c("WerkOrderHeader")("woh_Ordernr").Omschrijving) ' Leeg has no settings
         Assert.Null(c("STNDLijst"))
         Assert.Null(c("PlanningActiviteit"))
 
@@ -304,15 +325,24 @@ Public Class TorbeZoDataTests
         user = Answer(".", "type --delay 20 " & file & ";key Return", ".", "key Return")
         c.LoadFromFile()
         user.Join()
-        IO.File.Delete(file)
         Dim rows = BuildDataTable("SELECT cs_VeldNaam, cs_Omschrijving, cs_MaxLength, cs_AlsVeldnaam FROM CConstanten ORDER BY cs_VeldNaam", con)
         Assert.Equal("ohh_Klantnaam::0:Relaties,rel_Naam|rel_Naam:Naam:30:", String.Join("|", rows.Rows.Cast(Of DataRow).Select(Function(r) String.Join(":", r.ItemArray))))
+
+        ' A file whose rows lack columns of the table is not loaded, and the settings stay.
+        IO.File.WriteAllText(file, "<NewDataSet><CConstanten><cs_DatabaseNaam>ATLEp_Development</cs_DatabaseNaam><cs_TabelNaam>Relaties</cs_TabelNaam><cs_VeldNaam>rel_Plaats</cs_VeldNaam></CConstanten></NewDataSet>")
+        user = Answer(".", "type --delay 20 " & file & ";key Return")
+        Assert.ThrowsAny(Of Exception)(Sub() c.LoadFromFile())
+        user.Join()
+        IO.File.Delete(file)
+        Assert.Equal(2, CInt(Cell("SELECT COUNT(*) FROM CConstanten")))
         con.CloseConnection()
     End Sub
 
     <Fact>
     Public Sub VulTabelConstantenAddsARowForEveryColumnWithoutOne()
         AddSetting("PlanningActiviteit", "pact_Naam", omschrijving:="Eigen")
+        Sql("CREATE TABLE Bijlage (bijl_ID int IDENTITY(1,1) NOT NULL PRIMARY KEY, bijl_Naam varchar(40) NOT NULL, bijl_Inhoud varbinary(4000) NULL)").ExecuteNonQuery()
+        Sql("CREATE TABLE Teller (tel_ID int IDENTITY(1,1) NOT NULL PRIMARY KEY, TmsUpdate datetime NULL)").ExecuteNonQuery()
         Dim con = Open()
         Dim c As New ALDETOR_Constanten(con)
         ' "No" (the default button) leaves the settings as they are.
@@ -331,6 +361,9 @@ Public Class TorbeZoDataTests
         Assert.Equal("woh_Faktuurkorting:15:11:2:1|woh_GeplandeTijd:7:5:0:1|woh_Orderdatum:16:10:0:2",
                      String.Join("|", rows.Rows.Cast(Of DataRow).OrderBy(Function(r) r(0)).Select(Function(r) String.Join(":", r.ItemArray))))
         Assert.Equal(0, CInt(Cell("SELECT COUNT(*) FROM CConstanten WHERE cs_TabelNaam = 'View_PlanningAfspraak'")))
+        ' A binary column gets no row, nor does a table with only an identity and a TMS column.
+        Assert.Equal("bijl_Naam", Cell("SELECT cs_VeldNaam FROM CConstanten WHERE cs_TabelNaam IN ('Bijlage', 'Teller')"))
+        Assert.Equal(1, CInt(Cell("SELECT COUNT(*) FROM CConstanten WHERE cs_TabelNaam IN ('Bijlage', 'Teller')")))
         con.CloseConnection()
     End Sub
 End Class
