@@ -23,6 +23,7 @@ Public Class OnderhoudActiviteitenTests
         Using frm As New frmOnderhoudActiviteiten(db.DC)
             Dim naamBox = Find(Of A_TextV3)(frm, "txtNaam"), instellingen = Find(Of GroupBox)(frm, "gbInstellingen")
             Drive(Sub() frm.ShowDialog(),
+                  Sub() Press("F5"),                            ' nothing loaded: nothing to delete
                   Sub()
                       Type(CStr(id))
                       Press("Return")
@@ -87,7 +88,7 @@ Public Class OnderhoudActiviteitenTests
                   Sub()
                       Assert.Null(Naam(id))
                       Assert.True(Find(Of GroupBox)(frm, "gbSelectie").Enabled)
-                      Press("F4")
+                      Press("F5", "F4")                         ' F5 in lookup asks nothing; F4 closes
                   End Sub)
         End Using
     End Sub

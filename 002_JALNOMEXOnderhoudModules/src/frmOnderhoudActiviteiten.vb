@@ -76,6 +76,8 @@ Public Class frmOnderhoudActiviteiten
                     EnableDetail(False)
                 End If
             Case A_Controls_Net.A_FkeysControl.at_FKeysEnum.Delete
+                ' Delete is offered in edit mode only: in lookup mode no activity is being edited.
+                If txtActiviteitID.Enabled Then Exit Select
                 ' An ID of 0 means a new record that was never stored, so the No branch only
                 ' resets the form and nothing is deleted.
                 If m_Activity.pact_ActiviteitID > 0 Then
