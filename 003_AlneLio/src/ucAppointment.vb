@@ -181,7 +181,8 @@ Public Class ucAppointment
             
 
             'Tijd
-            .DrawString(Me.m_FromDate.ToString("HH:mm") + "-" + Me.m_ToDate.ToString("HH:mm"), m_TijdFont, Brushes.RoyalBlue, Me.Width - e.Graphics.MeasureString(Me.m_FromDate.ToString("HH:mm") + "-" + Me.m_ToDate.ToString("HH:mm"), m_TijdFont).Width, 2)
+            Dim tijd As String = Me.m_FromDate.ToString("HH:mm") + "-" + Me.m_ToDate.ToString("HH:mm")
+            .DrawString(tijd, m_TijdFont, Brushes.RoyalBlue, Me.Width - e.Graphics.MeasureString(tijd, m_TijdFont).Width, 2)
             'Boven
             .DrawString(Me.m_Tekst1, m_LabelFont, Brushes.Black, 2, 16)
             'Middel
