@@ -329,7 +329,7 @@ Public Class PlanningDb
         While Not IO.File.Exists(IO.Path.Combine(root, "GarageSuite.sln"))
             root = IO.Path.GetDirectoryName(root.TrimEnd(IO.Path.DirectorySeparatorChar))
         End While
-        Dim schema As String = IO.Path.Combine(root, "001_JalvoVio", "src", "dbAutofin", "AutoFin.sql")
+        Dim schema As String = IO.Path.Combine(root, "JalvoVio", "src", "dbAutofin", "AutoFin.sql")
         StandIn = New SqlServer.SqlServerStandIn(File, schema)
         StandIn.RunScript(schema)
         StandIn.RunScript(IO.Path.Combine(root, "examples", "Host", "demo-data.sql"))
