@@ -133,7 +133,7 @@ Partial Class frmOnderhoudActiviteiten
         Me.txtOmschrijving.FieldContainsError = False
         Me.txtOmschrijving.FieldMandatory = False
         Me.txtOmschrijving.FilterString = ""
-        Me.txtOmschrijving.FilterStringMode = CType(100, A_Controls_Net.Enums.FilterStringModes)
+        Me.txtOmschrijving.FilterStringMode = A_Controls_Net.Enums.FilterStringModes.No_Filtering
         Me.txtOmschrijving.FormatString = ""
         Me.txtOmschrijving.IconType = A_Controls_Net.Enums.IconTypes.Normal
         Me.txtOmschrijving.InvalidDateAction = A_Controls_Net.Enums.InvalidDateActions.TextShowError_ValueSetNull
@@ -172,7 +172,7 @@ Partial Class frmOnderhoudActiviteiten
         Me.txtNaam.FieldContainsError = False
         Me.txtNaam.FieldMandatory = True
         Me.txtNaam.FilterString = ""
-        Me.txtNaam.FilterStringMode = CType(100, A_Controls_Net.Enums.FilterStringModes)
+        Me.txtNaam.FilterStringMode = A_Controls_Net.Enums.FilterStringModes.No_Filtering
         Me.txtNaam.FormatString = ""
         Me.txtNaam.IconType = A_Controls_Net.Enums.IconTypes.Mandatory
         Me.txtNaam.InvalidDateAction = A_Controls_Net.Enums.InvalidDateActions.TextShowError_ValueSetNull

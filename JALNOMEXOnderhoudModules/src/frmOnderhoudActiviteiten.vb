@@ -107,7 +107,7 @@ Public Class frmOnderhoudActiviteiten
         End Select
     End Sub
 
-    Private Sub frmOnderhoud_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmOnderhoudActiviteiten_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'Set the form mode to the most common mode for this form.
         Me.StatusMode = A_Controls_Net.DORDAZA_BaseForm.StatusModes.Normaal_Modus
         'Let's set up the buttons we want to display
@@ -134,7 +134,7 @@ Public Class frmOnderhoudActiviteiten
         ' The number is shown with the "000000" format, so leading zeros are stripped before it
         ' becomes the start text of the search, e.g. "000042" becomes "42".
         frmSearch.ShowDialog("PlanningActiviteit", New String() {"pact_naam", "pact_omschrijving"}, New String() {"pact_ActiviteitID"}, _
-            New String() {"pact_ActiviteitID", "pact_naam", "pact_omschrijving"}, txtActiviteitID.Text.TrimStart(CChar("0")), Nothing, 0, System.ComponentModel.ListSortDirection.Ascending, dr)
+            New String() {"pact_ActiviteitID", "pact_naam", "pact_omschrijving"}, txtActiviteitID.Text.TrimStart("0"c), Nothing, 0, System.ComponentModel.ListSortDirection.Ascending, dr)
         If dr IsNot Nothing Then
             'Set the ID, I don't know if it was triggered by a click or ENTER-key.
             txtActiviteitID.Text = CStr(dr("pact_ActiviteitID"))
@@ -150,12 +150,12 @@ Public Class frmOnderhoudActiviteiten
 
     Private Function GetData(ByVal ID As Integer) As Boolean
         Dim recStatus As JalvoVio.JalvoVio.RecordStatus = Nothing
-        Dim m_ReturnValue As IQueryable(Of dbAutofin.Data.PlanningActiviteit) = g_DC.GetPlanningActiviteit(CType(ID, Integer), False, recStatus)
+        Dim foundActivities As IQueryable(Of dbAutofin.Data.PlanningActiviteit) = g_DC.GetPlanningActiviteit(ID, False, recStatus)
         'Did we find the requested record?
-        If m_ReturnValue IsNot Nothing Then
+        If foundActivities IsNot Nothing Then
             'Yes, we found the activity
             'Enable the other group boxes.
-            m_Activity = m_ReturnValue.FirstOrDefault
+            m_Activity = foundActivities.FirstOrDefault
             ' Validation is off here because EnableDetail with validation calls GetData, which
             ' would call EnableDetail again without end.
             EnableDetail(True, False)
@@ -275,7 +275,6 @@ Public Class frmOnderhoudActiviteiten
     Private Sub Init_A_Control(ByRef Control As Object)
         If TypeOf Control Is A_Controls_Net.A_Text Then
             'The only real AEF control on this form.
-            Dim tControl As A_Controls_Net.A_Text = CType(Control, A_Controls_Net.A_Text)
             With CType(Control, A_Controls_Net.A_Text)
                 'Does this control has a datatable defined?
                 If .DataTable <> "" AndAlso .DataField <> "" Then
