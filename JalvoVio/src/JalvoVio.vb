@@ -684,7 +684,6 @@ WelLock:
 
         Dim dQuery As IQueryable(Of PlanningGebruiker)
         Dim Result As Boolean = False
-        Dim pre As String = "planninggebruikers"
 
         If UserID <> -1 Then
             dQuery = From pp In g_DataContext.PlanningGebruiker _
@@ -698,8 +697,6 @@ WelLock:
             ' Deletes only when exactly one row matches. Without a UserID, an appointment linked
             ' to several users deletes nothing and returns False.
             If dQuery.Count = 1 Then
-                pre = g_GF.StripTableName(dQuery.First.ToString).ToLower
-
                 g_DataContext.PlanningGebruiker.DeleteOnSubmit(dQuery.First)
 
                 If Submit() Then Result = True
@@ -885,15 +882,12 @@ WelLock:
 
         Dim dQuery As IQueryable(Of PlanningHerhaling)
         Dim Result As Boolean = False
-        Dim pre As String = "TOASTER"
 
         dQuery = From pp In g_DataContext.PlanningHerhaling _
                      Where pp.her_HerhaalID = HerhaalID
 
         If Not dQuery Is Nothing Then
             If dQuery.Count = 1 Then
-                pre = g_GF.StripTableName(dQuery.First.ToString).ToLower
-
                 g_DataContext.PlanningHerhaling.DeleteOnSubmit(dQuery.First)
 
                 ' With AutoSubmit False the delete is queued but the result stays False.
@@ -1036,12 +1030,9 @@ WelLock:
                  Where pp.pa_AfspraakID = AfspraakID And pp.pa_Filiaal = g_Filiaalnr
 
         Dim Result As Boolean = False
-        Dim pre As String = "planningafspraak"
 
         If Not dQuery Is Nothing Then
             If dQuery.Count = 1 Then
-                pre = g_GF.StripTableName(dQuery.First.ToString).ToLower
-
                 g_DataContext.PlanningAfspraak.DeleteOnSubmit(dQuery.First)
 
                 If Submit() Then Result = True
