@@ -513,7 +513,7 @@ WelLock:
 
                                             Case 5 ' Laatste
 
-                                                If CInt(Date.DaysInMonth(ControleDatum.Year, ControleDatum.Month) - ControleDatum.Day) < 7 Then Result = True
+                                                If Date.DaysInMonth(ControleDatum.Year, ControleDatum.Month) - ControleDatum.Day < 7 Then Result = True
 
                                         End Select
 
@@ -580,7 +580,7 @@ WelLock:
 
                                         Case 5 ' Laatste
 
-                                            If CInt(Date.DaysInMonth(ControleDatum.Year, ControleDatum.Month) - ControleDatum.Day) < 7 Then Result = True
+                                            If Date.DaysInMonth(ControleDatum.Year, ControleDatum.Month) - ControleDatum.Day < 7 Then Result = True
 
                                     End Select
 
