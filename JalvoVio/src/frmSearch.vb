@@ -343,7 +343,7 @@ Public Class frmSearch
 	Private Sub dgvSearchResults_CellMouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles dgvSearchResults.CellMouseDoubleClick
 		' Afhandelen dubbeklik
 		' BUG 164: Gevalideerd dat geselecteerde rij niet -1 mag zijn => geen huidige rij te verkiezen
-		If e.RowIndex.ToString >= 0 Then
+		If e.RowIndex >= 0 Then
 			ReturnSearchResult(False)
 		End If
 	End Sub
