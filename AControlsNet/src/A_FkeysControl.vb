@@ -63,9 +63,7 @@ Public Class A_FkeysControl
 
     Property CustomButtons() As at_FKeysEnum
         Get
-            Dim X As at_FKeysEnum
-            X = m_CustomButtons
-            Return X
+            Return m_CustomButtons
         End Get
         Set(ByVal Value As at_FKeysEnum)
             If m_CustomButtons <> Value Then
@@ -104,7 +102,7 @@ Public Class A_FkeysControl
 
     Public Overrides Property Dock() As System.Windows.Forms.DockStyle
         Get
-            Return DirectCast(MyBase.Dock, System.Windows.Forms.DockStyle)
+            Return MyBase.Dock
         End Get
         Set(ByVal Value As System.Windows.Forms.DockStyle)
             MyBase.Dock = Value
@@ -259,15 +257,15 @@ Public Class A_FkeysControl
         , cmdF7.Click, cmdF10.Click, cmdF9.Click, cmdF8.Click, cmdF2.Click _
         , cmdF5.Click, cmdF12.Click, cmdF1.Click
 
-        Dim VB6FKeyarrayindex As Integer
+        Dim fKeyNumber As Integer
         ' Takes the digits after "cmdF" as the key number, e.g. "cmdF10" gives 10.
-        VB6FKeyarrayindex = DirectCast(Sender, Button).Name.Substring(4, DirectCast(Sender, Button).Name.Length - 4)
+        fKeyNumber = DirectCast(Sender, Button).Name.Substring(4, DirectCast(Sender, Button).Name.Length - 4)
 
         ' The check takes a zero-based index, hence the - 1. A click on a button outside
         ' CustomButtons raises nothing.
-        If CheckIfButtonExists(VB6FKeyarrayindex - 1) Then
+        If CheckIfButtonExists(fKeyNumber - 1) Then
 
-            Select Case VB6FKeyarrayindex
+            Select Case fKeyNumber
 
                 Case 1
                     ' A click passes the KeyArgs property value, while a key press passes
