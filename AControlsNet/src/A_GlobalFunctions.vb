@@ -41,7 +41,7 @@ Public Class A_GlobalFunctions
             Return True
         Else
             ' Backspace and Enter always pass, as does any key when pChars is Nothing or empty.
-            If pChar <> Chr(8) And pChar <> Chr(13) And pChars.Length > 0 Then
+            If pChar <> ControlChars.Back And pChar <> ControlChars.Cr And pChars.Length > 0 Then
                 Return pChars.IndexOf(pChar) > -1
             Else
                 Return True
@@ -148,9 +148,7 @@ Public Class A_GlobalFunctions
     End Function
 
     Public Function StripTableName(ByVal ObjectString As String) As String
-        Dim s As String = ObjectString
-        Dim arr() As String = s.Split(".")
-        Return arr.Last
+        Return ObjectString.Split(".").Last
     End Function
 
     Public Sub AddStr(ByRef pString As String, ByVal pStringToAdd As String)
@@ -162,8 +160,7 @@ Public Class A_GlobalFunctions
                 Return ""
             Else
                 If TypeOf Item Is Date Then
-                    Dim TempDate As New Date(1980, 1, 1)
-                    Return TempDate
+                    Return New Date(1980, 1, 1)
                 Else
                     Return 0
                 End If
@@ -212,11 +209,11 @@ Public Class A_GlobalFunctions
     End Function
 
     Public Sub GetXMLfromResource(ByRef Stream As System.IO.Stream, ByRef DS As DataSet)
-        Dim mStrmReader As System.IO.StreamReader = New System.IO.StreamReader(Stream)
-        DS.ReadXml(mStrmReader.BaseStream)
+        Dim reader As System.IO.StreamReader = New System.IO.StreamReader(Stream)
+        DS.ReadXml(reader.BaseStream)
         ' Closing the reader also closes the caller's stream.
-        mStrmReader.Close()
-        mStrmReader = Nothing
+        reader.Close()
+        reader = Nothing
     End Sub
 
     Public Sub FillMonths(ByRef dt As DataTable, ByVal year As Integer)
