@@ -25,13 +25,13 @@ Public Class A_Checkbox
     Public Event CheckStateChanged(ByVal CheckState As CheckState, ByVal [Checked] As Boolean)
 
     'EVENT HANDLERS
-    Private Sub A_ComboBox_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.GotFocus
+    Private Sub A_Checkbox_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.GotFocus
         ' Focus is passed straight to the inner checkbox, so its GotFocus and LostFocus handlers
         ' drive the highlight colour.
         chkInput.Focus()
     End Sub
 
-    Private Sub A_ComboBox_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub A_Checkbox_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The designer leaves the placeholder text in the label, so the stored caption is applied
         ' here before the first layout.
         lblDescription.Text = pr_LabelText
@@ -216,7 +216,7 @@ Public Class A_Checkbox
         End If
     End Sub
 
-    Private Sub A_ComboBox_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MouseEnter, chkInput.MouseEnter, lblDescription.MouseEnter, pbIcon.MouseEnter
+    Private Sub A_Checkbox_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MouseEnter, chkInput.MouseEnter, lblDescription.MouseEnter, pbIcon.MouseEnter
         ' An empty tooltip string turns the tooltip off. Any child the mouse enters shows it
         ' against the whole control.
         If pr_ToolTip <> "" Then
@@ -224,7 +224,7 @@ Public Class A_Checkbox
         End If
     End Sub
 
-    Private Sub A_ComboBox_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MouseLeave, chkInput.MouseLeave, lblDescription.MouseLeave, pbIcon.MouseLeave
+    Private Sub A_Checkbox_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MouseLeave, chkInput.MouseLeave, lblDescription.MouseLeave, pbIcon.MouseLeave
         ToolTip1.Hide(Me)
     End Sub
 
@@ -257,7 +257,7 @@ Public Class A_Checkbox
     End Property
 
     'PRIVATE EVENTS
-    Private Sub A_ComboBox_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+    Private Sub A_Checkbox_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         ' Going through the property setter re-runs SetupControl, so the checkbox position follows
         ' the new size.
         LabelWidth = pr_LabelSpacing
@@ -295,17 +295,17 @@ Public Class A_Checkbox
     End Sub
 
     Private Sub SetupTextbox()
-        Dim labelwidth As Integer = 0
+        Dim checkboxLeft As Integer = 0
         If lblDescription.Visible Then
             ' Example: a visible label 150 wide and a visible icon 16 wide give 155 + 17 = 172 for
             ' the checkbox. With the label hidden, the icon sits at 0 and the checkbox at 17.
-            labelwidth += lblDescription.Left + lblDescription.Width + 5
+            checkboxLeft += lblDescription.Left + lblDescription.Width + 5
         End If
         If pbIcon.Visible Then
-            labelwidth += pbIcon.Width + 1
+            checkboxLeft += pbIcon.Width + 1
         End If
-        chkInput.Left = labelwidth
-        chkInput.Width = Me.Width - labelwidth
+        chkInput.Left = checkboxLeft
+        chkInput.Width = Me.Width - checkboxLeft
         ' The height is always forced to 20 whatever the designer or caller sets.
         Me.MinimumSize = New Size(0, 20)
         Me.Height = 20
@@ -325,17 +325,17 @@ Public Class A_Checkbox
         End If
     End Sub
 
-    Private Sub cbInput_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkInput.GotFocus
+    Private Sub chkInput_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkInput.GotFocus
         m_GotFocus = True
         SetBackgroundColor()
     End Sub
 
-    Private Sub cbInput_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkInput.LostFocus
+    Private Sub chkInput_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkInput.LostFocus
         m_GotFocus = False
         SetBackgroundColor()
     End Sub
 
-    Private Sub cbInput_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles chkInput.Validating
+    Private Sub chkInput_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles chkInput.Validating
 
     End Sub
 
