@@ -53,19 +53,19 @@ Public Class A_TextNew
         End Set
     End Property
 
-    Private Sub A_Text_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+    Private Sub A_TextNew_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         MaskedTextBox1.BackColor = m_Clr_Normaal
         ' Flags set before the load keep their colour.
         Me.BackColor = If(m_InvoerOnjuist, m_Clr_Fout, If(m_InvoerVerplicht, m_Clr_Verplicht, MaskedTextBox1.BackColor))
     End Sub
 
-    Private Sub A_Text_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
+    Private Sub A_TextNew_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         e.Graphics.CompositingQuality = CompositingQuality.HighQuality
         e.Graphics.Clear(Me.BackColor)
 
         ' Corners use Width - 1 and Height - 1 so the 1-pixel frame stays inside the client area.
         ' The first point is repeated to close the outline.
-        Dim mPoints() As Point = {New Point(0, 0), New Point(Me.Width - 1, 0), New Point(Me.Width - 1, Me.Height - 1), _
+        Dim framePoints() As Point = {New Point(0, 0), New Point(Me.Width - 1, 0), New Point(Me.Width - 1, Me.Height - 1), _
                         New Point(0, Me.Height - 1), New Point(0, 0)}
 
         If m_InvoerOnjuist Then
@@ -78,7 +78,7 @@ Public Class A_TextNew
             End If
         End If
         Using framePen As New Pen(Color.FromArgb(255, 123, 158, 189), 1)
-            e.Graphics.DrawLines(framePen, mPoints)
+            e.Graphics.DrawLines(framePen, framePoints)
         End Using
     End Sub
 
@@ -90,7 +90,7 @@ Public Class A_TextNew
         MaskedTextBox1.BackColor = m_Clr_Normaal
     End Sub
 
-    Private Sub A_Text_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
+    Private Sub A_TextNew_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
         ' The inner box sits at (5, 2), so subtracting 7 leaves 5 pixels left and 2 right, and
         ' subtracting 4 leaves 2 above and below. For example, 107 x 17 gives 100 x 13.
         MaskedTextBox1.Height = Me.Height - 4
