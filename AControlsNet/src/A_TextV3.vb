@@ -589,15 +589,15 @@ Public Class A_TextV3
     End Sub
     ''' <summary>
     ''' This must run after SetupLabel and SetupIcon, because the left edge is computed from their
-    ''' visibility. For example, a visible label 150 wide at 0 plus a visible 16-pixel icon give l =
-    ''' 155 + 17 = 172, and the box width is Me.Width - 172.
+    ''' visibility. For example, a visible label 150 wide at 0 plus a visible 16-pixel icon give
+    ''' boxLeft = 155 + 17 = 172, and the box width is Me.Width - 172.
     ''' </summary>
     Private Sub SetupTextbox()
         'gekozen opmaak van het tekstvak toepassen naargelang MultiLine
-        Dim l As Integer = 0
+        Dim boxLeft As Integer = 0
 
-        If lblDescription.Visible Then l = l + lblDescription.Left + lblDescription.Width + 5
-        If pbIcon.Visible Then l = l + pbIcon.Width + 1
+        If lblDescription.Visible Then boxLeft = boxLeft + lblDescription.Left + lblDescription.Width + 5
+        If pbIcon.Visible Then boxLeft = boxLeft + pbIcon.Width + 1
 
         If pr_MultiLine Then
             mtbInput.Visible = False
@@ -611,8 +611,8 @@ Public Class A_TextV3
             m_ActiveEditBox = mtbInput
         End If
         m_ActiveEditBox.Visible = True
-        m_ActiveEditBox.Left = l
-        m_ActiveEditBox.Width = Me.Width - l
+        m_ActiveEditBox.Left = boxLeft
+        m_ActiveEditBox.Width = Me.Width - boxLeft
         ' A single-line field is forced to a height of 20. A multi-line field is kept at a height
         ' of at least 40.
         If Not pr_MultiLine Then
@@ -676,7 +676,7 @@ Public Class A_TextV3
             ' A MaxLength of 0 or less turns the length limit off. At the limit every printable
             ' key is refused, including one that would replace selected text.
             If pr_MaxLength > 0 Then
-                If CType(m_ActiveEditBox, Control).Text.Length >= pr_MaxLength Then
+                If m_ActiveEditBox.Text.Length >= pr_MaxLength Then
                     'Check maximum keylenght
                     e.Handled = True
                     Exit Sub
