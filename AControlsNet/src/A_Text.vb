@@ -1211,7 +1211,7 @@ Public Class A_Text
     Dim m_sBackup As String
     Private blnKeyPressed As Boolean
 
-    Private Sub txt_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt.Leave
+    Private Sub txt_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt.Enter
     End Sub
     Private Sub txt_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt.Leave
     End Sub
@@ -1322,8 +1322,8 @@ Public Class A_Text
                 End If
             End If
 
-            ' Enter (13) skips the quote, bracket and style checks.
-            If e.KeyChar <> Chr(13) Then
+            ' Enter skips the quote, bracket and style checks.
+            If e.KeyChar <> ControlChars.Cr Then
                 If m_AllowDoubleQuote = False And e.KeyChar = Chr(34) Then
                     e.Handled = True
                 ElseIf m_AllowQuote = False And e.KeyChar = Chr(39) Then
@@ -1416,13 +1416,13 @@ Public Class A_Text
                     Dim iMaxLen As Integer
                     bHasDecDigits = (InStr(1, txt.Text, ".") > 0)
                     bHasNegative = (InStr(1, txt.Text, "-") > 0)
-                    iMaxLen = CInt(Me.MaxLength)
+                    iMaxLen = Me.MaxLength
                     ' While no point has been typed, room is kept for the point and
                     ' NrOfDecimals digits. Example: MaxLength 8 and NrOfDecimals 2 leave 5
                     ' characters for the integer part, so a sixth typed digit is cut off.
                     If m_AllowDecimals Then
                         If Not bHasDecDigits Then
-                            iMaxLen = iMaxLen - (CInt(Me.NrOfDecimals) + 1)
+                            iMaxLen = iMaxLen - (Me.NrOfDecimals + 1)
                         End If
                     End If
                     If Len(txt.Text) >= iMaxLen Then
@@ -1590,8 +1590,8 @@ Public Class A_Text
     ''' are inserted here directly.
     ''' </summary>
     Private Sub Validate_Numeric(ByRef KeyAscii As Integer)
-        ' Backspace (8) is always let through.
-        If KeyAscii = 8 Then
+        ' Backspace is always let through.
+        If KeyAscii = Keys.Back Then
             Exit Sub
         End If
         ' Alvorens de keypress wordt behandeld al kijken of waarde wel is toegestaan, anders revert:
@@ -1722,7 +1722,7 @@ Public Class A_Text
         iSelStart = txt.SelectionStart
 
         If ((KeyAscii < Asc("0") Or KeyAscii > Asc("9")) And KeyAscii <> Asc("-") _
-           And KeyAscii <> 8 And KeyAscii <> Asc(" ")) Then
+           And KeyAscii <> Keys.Back And KeyAscii <> Asc(" ")) Then
             ' Niks. Nada.
         ElseIf txt.SelectionLength = Len(txt.Text) And KeyAscii = Asc("0") Then
             If txt.SelectionLength = Len(txt.Text) Then
@@ -1735,7 +1735,7 @@ Public Class A_Text
             ElseIf iSelStart > 2 And iSelStart < 6 Then
                 iSelStart = 6
             End If
-        ElseIf KeyAscii = 8 Then
+        ElseIf KeyAscii = Keys.Back Then
             ' Backspace writes 0 over the previous digit, stepping over a separator, and moves
             ' the caret back.
             If iSelStart > 0 Then
@@ -1779,7 +1779,7 @@ Begin:
                 Case 1
                     ' After a 3, a second day digit above 1 restarts the day, e.g. 3 then 5
                     ' gives "05".
-                    If Strings.Left(txt.Text, 1) = "3" And KeyAscii > 49 Then '"1" Then
+                    If Strings.Left(txt.Text, 1) = "3" And KeyAscii > Asc("1") Then
                         txt.Text = "0" & Chr(KeyAscii) & Strings.Right(txt.Text, 8)
                     Else
                         txt.Text = Strings.Left(txt.Text, iSelStart) & Chr(KeyAscii) & Strings.Right(txt.Text, 8)
@@ -1874,7 +1874,7 @@ Begin:
         Dim iSelStart As Integer
         iSelStart = txt.SelectionStart
         If ((KeyAscii < Asc("0") Or KeyAscii > Asc("9")) And KeyAscii <> Asc(":") _
-                           And KeyAscii <> Asc(",") And KeyAscii <> Asc(".") And KeyAscii <> 8) Then
+                           And KeyAscii <> Asc(",") And KeyAscii <> Asc(".") And KeyAscii <> Keys.Back) Then
             KeyAscii = 0
             Exit Sub
         ElseIf txt.Text.Trim = "" Then
@@ -1889,7 +1889,7 @@ Begin:
             If iSelStart < 3 Then
                 iSelStart = 3
             End If
-        ElseIf KeyAscii = 8 Then
+        ElseIf KeyAscii = Keys.Back Then
             If iSelStart > 0 Then
                 If iSelStart = 3 Then
                     iSelStart = iSelStart - 2
@@ -1974,7 +1974,7 @@ Begin:
 
     Private Sub Validate_Time1(ByRef KeyAscii As Integer)
         ' Alvorens de keypress wordt behandeld al kijken of waarde wel is toegestaan, anders revert:
-        If KeyAscii = 8 Then Exit Sub
+        If KeyAscii = Keys.Back Then Exit Sub
 
         If ((KeyAscii < Asc("0") Or KeyAscii > Asc("9")) And KeyAscii <> Asc(":") _
           And KeyAscii <> Asc(",") And KeyAscii <> Asc(".")) Then
@@ -2026,15 +2026,15 @@ Begin:
                     txt.SelectionStart = InStr(1, txt.Text, ":")
                 End If
             Else
-                If Len(Trim(txt.Text)) = 2 And Not Chr(KeyAscii) = ":" And KeyAscii <> 8 Then
+                If Len(Trim(txt.Text)) = 2 And Not Chr(KeyAscii) = ":" And KeyAscii <> Keys.Back Then
                     KeyAscii = 0
                 Else
-                    Dim iSMart As Integer
-                    iSMart = InStr(1, txt.Text, ":")
-                    If iSMart Then
-                        If iSMart <= txt.SelectionStart Then
+                    Dim iColon As Integer
+                    iColon = InStr(1, txt.Text, ":")
+                    If iColon Then
+                        If iColon <= txt.SelectionStart Then
                             blnRaiseChangeEvent = True
-                            If Len(txt.Text) - iSMart > 1 Then
+                            If Len(txt.Text) - iColon > 1 Then
                                 If txt.SelectionLength = 0 Then
                                     iSSTart = txt.SelectionStart
                                     On Error Resume Next
