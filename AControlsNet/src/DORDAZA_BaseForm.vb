@@ -94,9 +94,9 @@ Partial Public Class DORDAZA_BaseForm
 
                     ElseIf TypeOf BaseControl Is A_DatumHerhaalSelector Then
                         'A_datumherhaalCOntrol
-                        Dim tic As A_DatumHerhaalSelector
-                        tic = DirectCast(BaseControl, A_DatumHerhaalSelector)
-                        AddHandler tic.GotFocus, AddressOf Control_GotFocus
+                        Dim selector As A_DatumHerhaalSelector
+                        selector = DirectCast(BaseControl, A_DatumHerhaalSelector)
+                        AddHandler selector.GotFocus, AddressOf Control_GotFocus
                     Else
                         AddHandler BaseControl.GotFocus, AddressOf Control_GotFocus
                     End If
@@ -121,9 +121,9 @@ Partial Public Class DORDAZA_BaseForm
 
                     ElseIf TypeOf BaseControl Is A_DatumHerhaalSelector Then
                         'A_datumherhaalCOntrol
-                        Dim tic As A_DatumHerhaalSelector
-                        tic = DirectCast(BaseControl, A_DatumHerhaalSelector)
-                        AddHandler tic.LostFocus, AddressOf Control_LostFocus
+                        Dim selector As A_DatumHerhaalSelector
+                        selector = DirectCast(BaseControl, A_DatumHerhaalSelector)
+                        AddHandler selector.LostFocus, AddressOf Control_LostFocus
                     Else
                         AddHandler BaseControl.LostFocus, AddressOf Control_LostFocus
                     End If
