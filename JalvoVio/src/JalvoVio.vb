@@ -616,8 +616,7 @@ WelLock:
             ' Returns the record ID (only if the table has a numeric record ID defined)
             Return Afspraak.pa_AfspraakID
         Else
-            ' After a failed submit the insert is still pending in the shared context and is
-            ' retried by the next Submit from any caller.
+            ' A failed submit has taken the insert back out of the shared context.
             Return -1
         End If
 
