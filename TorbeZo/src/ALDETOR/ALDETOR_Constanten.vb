@@ -221,13 +221,13 @@ Public Class ALDETOR_Constanten
     ''' <summary>
     ''' Lees constanten uit tabel CConstanten voor de angegeven tabel
     ''' </summary>
-    ''' <param name="pTableFreek">naam van de tabel</param>
+    ''' <param name="pTableName">naam van de tabel</param>
     ''' <remarks>verterkte constantindication 'permitNulls' wordt niet uitgelezen</remarks>
-    Private Function PrepareTable(ByVal pTableFreek As String) As Boolean
+    Private Function PrepareTable(ByVal pTableName As String) As Boolean
         Dim Sql As String
-        Dim da As SqlDataReader
+        Dim reader As SqlDataReader
         Dim ds As ALDETOR_DataSet
-        Dim constRow As AldeTor_ConstantRow
+        Dim constRow As ALDETOR_ConstantRow
         Dim GroupItem(1) As String
         Dim ConstantTable As ALDETOR_ConstantTable
         Dim cmd As SqlClient.SqlCommand
@@ -238,7 +238,7 @@ Public Class ALDETOR_Constanten
         Dim Col As DataColumn
         Dim dr As DataRow
         Dim [Type] As Integer
-        Dim DatabaseName As String
+        Dim AlsVeldnaam As String
         Dim CategorieName As String
         Dim Omschrijving As String
         Dim Tooltip As String
@@ -249,7 +249,7 @@ Public Class ALDETOR_Constanten
         Dim AtlSearchWindow As String
 
         ' check aanwezigheid parameters
-        If pTableFreek = "" Then Return False
+        If pTableName = "" Then Return False
 
         '--------------------------------------------------
         'Vullen van de constanten
@@ -264,7 +264,7 @@ Public Class ALDETOR_Constanten
         AddStr(Sql, "    FROM CConstanten")
         ' Tables whose name starts with STND are never loaded here.
         AddStr(Sql, "WHERE     (NOT (cs_TabelNaam LIKE 'STND%'))")
-        AddStr(Sql, "And cs_TabelNaam = '" & Replace(pTableFreek, "'", "''") & "'")
+        AddStr(Sql, "And cs_TabelNaam = '" & Replace(pTableName, "'", "''") & "'")
         ds = New ALDETOR_DataSet(m_Connection)
         cb = New SqlClient.SqlCommandBuilder
         cmd = New SqlClient.SqlCommand
@@ -274,32 +274,32 @@ Public Class ALDETOR_Constanten
             cmd.CommandText = Sql
             cmd.Connection = m_Connection.SqlConnection
 
-            da = cmd.ExecuteReader()
-            ds.AddDataSqlDataReader(da, "Constanten")
+            reader = cmd.ExecuteReader()
+            ds.AddDataSqlDataReader(reader, "Constanten")
         Catch ex As SqlClient.SqlException
             ' The SQL error number and message are kept in the text, and the original exception is
             ' kept as the inner one.
             Throw New Exception("Error in ALDETOR_DataSet during fill." & Chr(13) & Chr(10) & ex.Number & ", " & ex.Message, ex)
         Finally
-            If da IsNot Nothing Then da.Close()
+            If reader IsNot Nothing Then reader.Close()
         End Try
 
         ' With no rows, no entry is added to m_Constanten and the function returns False.
         If ds("Constanten").Rows.Count > 0 Then
             'Vullen van de constanten
-            ConstantTable = m_Constanten.Add(pTableFreek)
+            ConstantTable = m_Constanten.Add(pTableName)
             For Each dr In ds("Constanten").Rows
                 constRow = ConstantTable.Add(CStr(dr.Item("cs_VeldNaam")))
 
                 With dr
 
                     ' Check if special constantindication
-                    DatabaseName = Trim(CStr(.Item("cs_AlsVeldnaam")))
+                    AlsVeldnaam = Trim(CStr(.Item("cs_AlsVeldnaam")))
 
                     ' An empty cs_AlsVeldnaam, or one naming a table without settings, means the row
                     ' carries its own settings. Otherwise it names another entry as "table,field",
                     ' and that entry's settings are copied.
-                    If DatabaseName = "" OrElse Me.ConstantTable(Split(DatabaseName, ",")(0)) Is Nothing Then
+                    If AlsVeldnaam = "" OrElse Me.ConstantTable(Split(AlsVeldnaam, ",")(0)) Is Nothing Then
                         ' no special constantindication so move data
                         'constant row
                         For Each Col In ds("Constanten").Columns
@@ -315,7 +315,7 @@ Public Class ALDETOR_Constanten
                         ' in message it can be specified which table in which database has the data
                         ' but for the time beeing we always take the databaseName from the constantSet.
 
-                        GroupItem = Split(DatabaseName, ",")
+                        GroupItem = Split(AlsVeldnaam, ",")
 
                         ' we store this info in the settings set
                         CategorieName = .Item("cs_Categorie").ToString
@@ -410,7 +410,7 @@ Public Class ALDETOR_Constanten
         ' cleaning up
         cb = Nothing
         cmd = Nothing
-        da = Nothing
+        reader = Nothing
     End Function
 
     ''' <summary>
