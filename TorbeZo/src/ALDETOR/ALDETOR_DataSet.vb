@@ -153,7 +153,7 @@ Public Class ALDETOR_DataSet : Implements IDisposable
     End Function
     Public Function OpenTable(ByVal pSql As String, ByVal pCon As ALDETOR_DBConnection, ByVal pTableName As String, Optional ByVal pClearAll As Boolean = False, Optional ByVal Hierarchical As Boolean = False) As Boolean
         m_ReadOnly = False
-        OpenTable = m_OpenTable(pSql, pCon, pTableName, pClearAll, Hierarchical)
+        OpenTable = OpenTableCore(pSql, pCon, pTableName, pClearAll, Hierarchical)
     End Function
 
     Public Function Update(Optional ByVal pNoRefill As Boolean = False) As Boolean
@@ -476,7 +476,7 @@ Public Class ALDETOR_DataSet : Implements IDisposable
 #End Region
 
 #Region "Private Functions"
-    Private Function m_OpenTable(ByVal pSql As String, ByVal pCon As ALDETOR_DBConnection, ByVal pTableName As String, Optional ByVal pClearAll As Boolean = False, Optional ByVal Hierarchical As Boolean = False) As Boolean
+    Private Function OpenTableCore(ByVal pSql As String, ByVal pCon As ALDETOR_DBConnection, ByVal pTableName As String, Optional ByVal pClearAll As Boolean = False, Optional ByVal Hierarchical As Boolean = False) As Boolean
         'Prepare sqlDataAdapter
 
         If pClearAll Or (Me.Ds.Tables.Count >= 1 And Me.Ds.Tables.Contains(pTableName)) Then  'Dataset must be empty
@@ -537,7 +537,7 @@ Public Class ALDETOR_DataSet : Implements IDisposable
             Try
                 Me.m_Sd.Fill(Me.Ds, pTableName)
                 If Me.Ds.Tables(pTableName).Rows.Count > 0 Then
-                    m_OpenTable = True
+                    OpenTableCore = True
                     If Me.Ds.Tables.Count = 1 Then
                         State = AtlDsState.SingleTable
                     Else
@@ -569,7 +569,7 @@ Public Class ALDETOR_DataSet : Implements IDisposable
             Dim dt As DataTable = ALDETOR_Algemeen.BuildDataTable(pSql, m_Connection, True)
             dt.TableName = pTableName
             Me.Ds.Tables.Add(dt)
-            m_OpenTable = dt.Rows.Count > 0
+            OpenTableCore = dt.Rows.Count > 0
         End If
     End Function
 #End Region
