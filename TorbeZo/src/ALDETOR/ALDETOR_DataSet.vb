@@ -180,15 +180,15 @@ Public Class ALDETOR_DataSet : Implements IDisposable
                 Throw New Exception("c_RECORD_GEWIJZIGD")
 
             Catch ex As System.Data.SqlClient.SqlException
-                Dim result2 As String = ""
+                Dim columnErrors As String = ""
                 For Each aRow As DataRow In Ds.Tables(0).Rows
                     Dim col As DataColumn
                     For Each col In aRow.GetColumnsInError()
-                        ALDETOR_Algemeen.AddStr(result2, col.ColumnName & ": " & aRow.GetColumnError(col))
-                        ALDETOR_Algemeen.AddStr(result2, "")
+                        ALDETOR_Algemeen.AddStr(columnErrors, col.ColumnName & ": " & aRow.GetColumnError(col))
+                        ALDETOR_Algemeen.AddStr(columnErrors, "")
                     Next
                 Next
-                ALDETOR_Algemeen.AddStr(sErrorMsg, result2)
+                ALDETOR_Algemeen.AddStr(sErrorMsg, columnErrors)
                 If m_Sd.UpdateCommand IsNot Nothing Then
                     ALDETOR_Algemeen.AddStr(sErrorMsg, m_Sd.UpdateCommand.CommandText)
                     ALDETOR_Algemeen.AddStr(sErrorMsg, "")
@@ -199,15 +199,15 @@ Public Class ALDETOR_DataSet : Implements IDisposable
                 ALDETOR_Algemeen.AddStr(sErrorMsg, "")
                 Throw New Exception("SqlException", ex)
             Catch ex As System.Data.DataException
-                Dim result2 As String = ""
+                Dim columnErrors As String = ""
                 For Each aRow As DataRow In Ds.Tables(0).Rows
                     Dim col As DataColumn
                     For Each col In aRow.GetColumnsInError()
-                        ALDETOR_Algemeen.AddStr(result2, col.ColumnName & ": " & aRow.GetColumnError(col))
-                        ALDETOR_Algemeen.AddStr(result2, "")
+                        ALDETOR_Algemeen.AddStr(columnErrors, col.ColumnName & ": " & aRow.GetColumnError(col))
+                        ALDETOR_Algemeen.AddStr(columnErrors, "")
                     Next
                 Next
-                ALDETOR_Algemeen.AddStr(sErrorMsg, result2)
+                ALDETOR_Algemeen.AddStr(sErrorMsg, columnErrors)
                 If m_Sd.UpdateCommand IsNot Nothing Then
                     ALDETOR_Algemeen.AddStr(sErrorMsg, m_Sd.UpdateCommand.CommandText)
                     ALDETOR_Algemeen.AddStr(sErrorMsg, "")
@@ -218,15 +218,15 @@ Public Class ALDETOR_DataSet : Implements IDisposable
                 ALDETOR_Algemeen.AddStr(sErrorMsg, "")
                 Throw New Exception(ex.Message, ex)
             Catch ex As System.Data.SqlTypes.SqlTypeException
-                Dim result2 As String = ""
+                Dim columnErrors As String = ""
                 For Each aRow As DataRow In Ds.Tables(0).Rows
                     Dim col As DataColumn
                     For Each col In aRow.GetColumnsInError()
-                        ALDETOR_Algemeen.AddStr(result2, col.ColumnName & ": " & aRow.GetColumnError(col))
-                        ALDETOR_Algemeen.AddStr(result2, "")
+                        ALDETOR_Algemeen.AddStr(columnErrors, col.ColumnName & ": " & aRow.GetColumnError(col))
+                        ALDETOR_Algemeen.AddStr(columnErrors, "")
                     Next
                 Next
-                ALDETOR_Algemeen.AddStr(sErrorMsg, result2)
+                ALDETOR_Algemeen.AddStr(sErrorMsg, columnErrors)
                 If m_Sd.UpdateCommand IsNot Nothing Then
                     ALDETOR_Algemeen.AddStr(sErrorMsg, m_Sd.UpdateCommand.CommandText)
                     ALDETOR_Algemeen.AddStr(sErrorMsg, "")
@@ -237,18 +237,18 @@ Public Class ALDETOR_DataSet : Implements IDisposable
                 ALDETOR_Algemeen.AddStr(sErrorMsg, "")
                 Throw New Exception(ex.Message, ex)
             Catch ex As Exception
-                Dim result2 As String = ""
+                Dim columnErrors As String = ""
                 For Each aRow As DataRow In Ds.Tables(0).Rows
 
                     Dim col As DataColumn
                     For Each col In aRow.GetColumnsInError()
-                        ALDETOR_Algemeen.AddStr(result2, col.ColumnName & ": " & aRow.GetColumnError(col))
-                        ALDETOR_Algemeen.AddStr(result2, "")
+                        ALDETOR_Algemeen.AddStr(columnErrors, col.ColumnName & ": " & aRow.GetColumnError(col))
+                        ALDETOR_Algemeen.AddStr(columnErrors, "")
                     Next
                 Next
                 If m_Sd.UpdateCommand IsNot Nothing Then
 
-                    ALDETOR_Algemeen.AddStr(sErrorMsg, result2)
+                    ALDETOR_Algemeen.AddStr(sErrorMsg, columnErrors)
                     ALDETOR_Algemeen.AddStr(sErrorMsg, m_Sd.UpdateCommand.CommandText.ToString)
                     ALDETOR_Algemeen.AddStr(sErrorMsg, "")
                     For Each par As SqlParameter In m_Sd.UpdateCommand.Parameters
