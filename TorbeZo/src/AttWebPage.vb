@@ -53,10 +53,10 @@ Public Class AttWebPage
 
     Public ReadOnly Property UrlPath() As String
         Get
-            Dim s As String
-            s = Request.Url.AbsoluteUri
-            s = s.Substring(0, s.LastIndexOf("/") + 1)
-            Return s
+            Dim url As String
+            url = Request.Url.AbsoluteUri
+            url = url.Substring(0, url.LastIndexOf("/") + 1)
+            Return url
         End Get
     End Property
 
@@ -117,11 +117,11 @@ Public Class AttWebPage
     Public Function FindGenericControlByTagName(ByVal tagName As String) As System.Web.UI.HTMLControls.HTMLGenericControl
         For Each obj As System.Web.UI.Control In Me.Controls
             If (TypeOf obj Is HTMLControls.HTMLGenericControl) Then
-                Dim bodyControl As HTMLControls.HTMLGenericControl
+                Dim genericControl As HTMLControls.HTMLGenericControl
 
-                bodyControl = DirectCast(obj, HTMLControls.HTMLGenericControl)
-                If (bodyControl.TagName.ToUpper() = tagName.ToUpper()) Then
-                    Return bodyControl
+                genericControl = DirectCast(obj, HTMLControls.HTMLGenericControl)
+                If (genericControl.TagName.ToUpper() = tagName.ToUpper()) Then
+                    Return genericControl
                 End If
             End If
         Next
