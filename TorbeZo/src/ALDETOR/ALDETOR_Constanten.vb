@@ -231,7 +231,6 @@ Public Class ALDETOR_Constanten
         Dim GroupItem(1) As String
         Dim ConstantTable As ALDETOR_ConstantTable
         Dim cmd As SqlClient.SqlCommand
-        Dim cb As SqlClient.SqlCommandBuilder
         '--------------------------------------------------
         ' parameters types in constanten tabel
         '--------------------------------------------------
@@ -266,7 +265,6 @@ Public Class ALDETOR_Constanten
         AddStr(Sql, "WHERE     (NOT (cs_TabelNaam LIKE 'STND%'))")
         AddStr(Sql, "And cs_TabelNaam = '" & Replace(pTableName, "'", "''") & "'")
         ds = New ALDETOR_DataSet(m_Connection)
-        cb = New SqlClient.SqlCommandBuilder
         cmd = New SqlClient.SqlCommand
 
         Try
@@ -408,7 +406,6 @@ Public Class ALDETOR_Constanten
         End If
 
         ' cleaning up
-        cb = Nothing
         cmd = Nothing
         reader = Nothing
     End Function
@@ -422,7 +419,6 @@ Public Class ALDETOR_Constanten
     ''' </param>
     ''' <remarks></remarks>
     Private Sub StartVullenConstanten(ByVal pItem As ItemKind)
-        Dim DataDir As String
         Dim dr As SqlClient.SqlDataReader
         Dim Dset As ALDETOR_DataSet
         Dim DsetConst As ALDETOR_DataSet
@@ -431,16 +427,13 @@ Public Class ALDETOR_Constanten
         Dim dr2 As DataRow
         Dim drCheck As DataRow
         Dim SearchNotFound As String
-        Dim Query As String
         Dim dt As DataTable
         Dim Col As DataColumn
         Dim cmd As SqlClient.SqlCommand
-        Dim cb As SqlClient.SqlCommandBuilder
         ' This name is stored in cs_DatabaseNaam for new rows and used to look up existing ones.
         Dim DatabaseName As String = "ATLEp_Development"
 
 
-        cb = New SqlClient.SqlCommandBuilder
         cmd = New SqlClient.SqlCommand
 
         '--------------------------------------------------
@@ -458,7 +451,6 @@ Public Class ALDETOR_Constanten
         dr = cmd.ExecuteReader
         Dset.AddDataSqlDataReader(dr, "Tables")
         dr.Close()
-        cb = Nothing
         cmd = Nothing
         dr = Nothing
 
@@ -485,7 +477,6 @@ Public Class ALDETOR_Constanten
         ' get tables within the database
         '--------------------------------------------------
         Dim NotSaveMsg As String = ""
-        Query = ""
 
         For Each dr2 In Dset(0).Rows
 
@@ -566,14 +557,12 @@ Public Class ALDETOR_Constanten
                                     ByVal TableName As String, _
                                     ByVal pCol As DataColumn)
         Dim DsetConst As ALDETOR_DataSet
-        Dim FileNr As Integer
         Dim Sql As String
         Dim drConst As DataRow
         Dim typeString As String
         Dim typeTypeCode As TypeCode
 
         DsetConst = New ALDETOR_DataSet(m_Connection) ' constanten dataset
-        FileNr = FreeFile()
 
 
         Sql = ""

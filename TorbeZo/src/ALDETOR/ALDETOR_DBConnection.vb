@@ -158,8 +158,6 @@ Public Class ALDETOR_DBConnection
   ''' rethrown wrapped in a new Exception with the cause as InnerException.
   ''' </summary>
   Public Function Execute(ByVal pSql As String, Optional ByVal pTransaction As SqlClient.SqlTransaction = Nothing) As Boolean
-    Dim rowseffected As Integer
-    Dim result As System.Windows.Forms.DialogResult = System.Windows.Forms.DialogResult.None
 
     Try
       ' An explicit pTransaction takes precedence over the stored Transaction and must belong to
@@ -169,7 +167,7 @@ Public Class ALDETOR_DBConnection
         If Not m_SqlConnection Is Nothing AndAlso m_SqlConnection.State = ConnectionState.Open Then
           'Initiate a command object with the current transaction.
           Dim cmdChange As New SqlClient.SqlCommand(pSql, m_SqlConnection, pTransaction)
-          rowseffected = cmdChange.ExecuteNonQuery()
+          cmdChange.ExecuteNonQuery()
           Execute = True
         Else
           Throw New Exception("Connection not instantiated or not valid to execute query.")
@@ -182,7 +180,7 @@ Public Class ALDETOR_DBConnection
           Else
             cmdChange = New SqlClient.SqlCommand(pSql, m_SqlConnection)
           End If
-          rowseffected = cmdChange.ExecuteNonQuery()
+          cmdChange.ExecuteNonQuery()
           Execute = True
         Else
           Throw New Exception("Connection not instantiated or not valid to execute query.")

@@ -423,7 +423,7 @@ Public Class ALDETOR_DataSet : Implements IDisposable
             cmd.Parameters.AddWithValue("@Value", pValue)
             Dim par As SqlParameter = cmd.Parameters.Add("@Identity", SqlDbType.Int, 0, pIdentityField)
             par.Direction = ParameterDirection.Output
-            Dim i As Integer = cmd.ExecuteNonQuery
+            cmd.ExecuteNonQuery()
 
             GetNewIdent = CInt(par.Value)
 
