@@ -129,7 +129,7 @@ Public Class ALDETOR_Constanten
         ' A non-empty Dir result means the file exists. The user must agree to delete it, or
         ' nothing is written.
         If Len(Trim(Dir(destFile))) > 0 Then
-            If MsgBox("Let op: de file bestaat al!" & Chr(13) & Chr(10) & "Deleten?", MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2) = MsgBoxResult.Yes Then
+            If MsgBox("Let op: de file bestaat al!" & vbCrLf & "Deleten?", MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2) = MsgBoxResult.Yes Then
                 Kill(destFile)
             Else
                 MsgBox("Saven gestopt!")
@@ -140,9 +140,9 @@ Public Class ALDETOR_Constanten
         Dset.Ds.WriteXml(destFile, XmlWriteMode.WriteSchema)
 
         If Err.Number <> 0 Then
-            MsgBox("Er is een fout opgetreden:" & Chr(13) & Chr(10) & "Error nummer: " & CStr(Err.Number) & Chr(13) & Chr(10) & "Error beschrijving: " & Err.Description, MsgBoxStyle.Critical)
+            MsgBox("Er is een fout opgetreden:" & vbCrLf & "Error nummer: " & CStr(Err.Number) & vbCrLf & "Error beschrijving: " & Err.Description, MsgBoxStyle.Critical)
         Else
-            MsgBox("File " & destFile & " gesaved..." & Chr(13) & Chr(10) & "Aantal records: " & Dset.Tables("CConstanten").Rows.Count)
+            MsgBox("File " & destFile & " gesaved..." & vbCrLf & "Aantal records: " & Dset.Tables("CConstanten").Rows.Count)
         End If
 
         Dset = Nothing
@@ -185,9 +185,9 @@ Public Class ALDETOR_Constanten
         End If
 
         If Err.Number <> 0 Then
-            MsgBox("Er is een fout opgetreden:" & Chr(13) & Chr(10) & "Error nummer: " & CStr(Err.Number) & Chr(13) & Chr(10) & "Error beschrijving: " & Err.Description, MsgBoxStyle.Critical)
+            MsgBox("Er is een fout opgetreden:" & vbCrLf & "Error nummer: " & CStr(Err.Number) & vbCrLf & "Error beschrijving: " & Err.Description, MsgBoxStyle.Critical)
         Else
-            MsgBox("File " & destFile & " gesaved..." & Chr(13) & Chr(10) & "Aantal records: " & Dset.Tables("CConstanten").Rows.Count)
+            MsgBox("File " & destFile & " gesaved..." & vbCrLf & "Aantal records: " & Dset.Tables("CConstanten").Rows.Count)
         End If
     End Sub
 
@@ -277,7 +277,7 @@ Public Class ALDETOR_Constanten
         Catch ex As SqlClient.SqlException
             ' The SQL error number and message are kept in the text, and the original exception is
             ' kept as the inner one.
-            Throw New Exception("Error in ALDETOR_DataSet during fill." & Chr(13) & Chr(10) & ex.Number & ", " & ex.Message, ex)
+            Throw New Exception("Error in ALDETOR_DataSet during fill." & vbCrLf & ex.Number & ", " & ex.Message, ex)
         Finally
             If reader IsNot Nothing Then reader.Close()
         End Try
@@ -455,7 +455,7 @@ Public Class ALDETOR_Constanten
         dr = Nothing
 
         If Dset(0).Rows.Count < 1 Then
-            MsgBox("CConstanten:VulTabelConstanten: Er zijn geen tabellen gevonden in de opgegeven database!" & Chr(13) & Chr(10) & "Controleer de connectionstring!", MsgBoxStyle.Critical)
+            MsgBox("CConstanten:VulTabelConstanten: Er zijn geen tabellen gevonden in de opgegeven database!" & vbCrLf & "Controleer de connectionstring!", MsgBoxStyle.Critical)
             Exit Sub
         End If
 
