@@ -6,8 +6,6 @@ Namespace ALDETOR
 Public Class ALDETOR_ConstantTable
 
     Public Function Add(ByVal FieldName As String) As ALDETOR_ConstantRow
-        Dim oField As ALDETOR_ConstantRow
-
         Dim oFieldNew As ALDETOR_ConstantRow
         oFieldNew = Nothing
         If oFieldNew Is Nothing Then
@@ -22,10 +20,7 @@ Public Class ALDETOR_ConstantTable
             End If
         End If
 
-        oField = oFieldNew
-
-        oFieldNew = Nothing
-        Return oField
+        Return oFieldNew
     End Function
 
     ''' <summary>

@@ -6,7 +6,6 @@ Namespace ALDETOR
 Public Class ALDETOR_Constants
 
     Public Function Add(ByVal TableName As String) As ALDETOR_ConstantTable
-        Dim oTbl As ALDETOR_ConstantTable
         Dim oTblNew As ALDETOR_ConstantTable
 
         ' A Nothing name throws NullReferenceException here, before the empty-name check.
@@ -30,11 +29,7 @@ Public Class ALDETOR_Constants
             End If
         End If
 
-        oTbl = oTblNew
-
-        oTblNew = Nothing
-
-        Return oTbl
+        Return oTblNew
     End Function
 
     Friend Function TableExists(ByVal pTablename As String) As Boolean
