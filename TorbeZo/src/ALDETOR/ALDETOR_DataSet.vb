@@ -398,11 +398,11 @@ Public Class ALDETOR_DataSet : Implements IDisposable
 
     Public Sub AddToInsertCommand(ByVal Sql As String)
         'For easy addition of iden(tity) fields to the insert command
-        Dim tmpStr As String = ""
+        Dim insertSql As String = ""
 
-        tmpStr = m_Sd.InsertCommand.CommandText
-        ALDETOR_Algemeen.AddStr(tmpStr, Sql)
-        m_Sd.InsertCommand.CommandText = tmpStr
+        insertSql = m_Sd.InsertCommand.CommandText
+        ALDETOR_Algemeen.AddStr(insertSql, Sql)
+        m_Sd.InsertCommand.CommandText = insertSql
     End Sub
 
     Public Function GetNewIdent(ByVal pTableName As String, ByVal pIdentityField As String, ByVal pField As String, ByVal pValue As String) As Integer
