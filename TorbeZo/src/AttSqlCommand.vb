@@ -126,10 +126,10 @@ Public Class AttSqlCommand
     ''' An unknown name raises no error and leaves the current connection string as it was.
     ''' </summary>
     Public Sub SetConnectionStringByName(ByVal name As String) Implements IAttSqlCommand.SetConnectionStringByName
-        Dim val As System.Configuration.ConnectionStringSettings
-        val = System.Configuration.ConfigurationManager.ConnectionStrings.Item(name)
-        If Not (val Is Nothing) Then
-            m_connectionString = val.ConnectionString
+        Dim setting As System.Configuration.ConnectionStringSettings
+        setting = System.Configuration.ConfigurationManager.ConnectionStrings.Item(name)
+        If Not (setting Is Nothing) Then
+            m_connectionString = setting.ConnectionString
         End If
     End Sub
 
