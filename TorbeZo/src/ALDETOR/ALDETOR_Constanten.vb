@@ -129,7 +129,7 @@ Public Class ALDETOR_Constanten
         ' A non-empty Dir result means the file exists. The user must agree to delete it, or
         ' nothing is written.
         If Len(Trim(Dir(destFile))) > 0 Then
-            If MsgBox("Let op: de file bestaat al!" & Chr(13) & Chr(10) & "Deleten?", MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2) = MsgBoxResult.Yes Then
+            If MsgBox("Let op: de file bestaat al!" & vbCrLf & "Deleten?", MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2) = MsgBoxResult.Yes Then
                 Kill(destFile)
             Else
                 MsgBox("Saven gestopt!")
@@ -140,9 +140,9 @@ Public Class ALDETOR_Constanten
         Dset.Ds.WriteXml(destFile, XmlWriteMode.WriteSchema)
 
         If Err.Number <> 0 Then
-            MsgBox("Er is een fout opgetreden:" & Chr(13) & Chr(10) & "Error nummer: " & CStr(Err.Number) & Chr(13) & Chr(10) & "Error beschrijving: " & Err.Description, MsgBoxStyle.Critical)
+            MsgBox("Er is een fout opgetreden:" & vbCrLf & "Error nummer: " & CStr(Err.Number) & vbCrLf & "Error beschrijving: " & Err.Description, MsgBoxStyle.Critical)
         Else
-            MsgBox("File " & destFile & " gesaved..." & Chr(13) & Chr(10) & "Aantal records: " & Dset.Tables("CConstanten").Rows.Count)
+            MsgBox("File " & destFile & " gesaved..." & vbCrLf & "Aantal records: " & Dset.Tables("CConstanten").Rows.Count)
         End If
 
         Dset = Nothing
@@ -185,9 +185,9 @@ Public Class ALDETOR_Constanten
         End If
 
         If Err.Number <> 0 Then
-            MsgBox("Er is een fout opgetreden:" & Chr(13) & Chr(10) & "Error nummer: " & CStr(Err.Number) & Chr(13) & Chr(10) & "Error beschrijving: " & Err.Description, MsgBoxStyle.Critical)
+            MsgBox("Er is een fout opgetreden:" & vbCrLf & "Error nummer: " & CStr(Err.Number) & vbCrLf & "Error beschrijving: " & Err.Description, MsgBoxStyle.Critical)
         Else
-            MsgBox("File " & destFile & " gesaved..." & Chr(13) & Chr(10) & "Aantal records: " & Dset.Tables("CConstanten").Rows.Count)
+            MsgBox("File " & destFile & " gesaved..." & vbCrLf & "Aantal records: " & Dset.Tables("CConstanten").Rows.Count)
         End If
     End Sub
 
@@ -221,24 +221,23 @@ Public Class ALDETOR_Constanten
     ''' <summary>
     ''' Lees constanten uit tabel CConstanten voor de angegeven tabel
     ''' </summary>
-    ''' <param name="pTableFreek">naam van de tabel</param>
+    ''' <param name="pTableName">naam van de tabel</param>
     ''' <remarks>verterkte constantindication 'permitNulls' wordt niet uitgelezen</remarks>
-    Private Function PrepareTable(ByVal pTableFreek As String) As Boolean
+    Private Function PrepareTable(ByVal pTableName As String) As Boolean
         Dim Sql As String
-        Dim da As SqlDataReader
+        Dim reader As SqlDataReader
         Dim ds As ALDETOR_DataSet
-        Dim constRow As AldeTor_ConstantRow
+        Dim constRow As ALDETOR_ConstantRow
         Dim GroupItem(1) As String
         Dim ConstantTable As ALDETOR_ConstantTable
         Dim cmd As SqlClient.SqlCommand
-        Dim cb As SqlClient.SqlCommandBuilder
         '--------------------------------------------------
         ' parameters types in constanten tabel
         '--------------------------------------------------
         Dim Col As DataColumn
         Dim dr As DataRow
         Dim [Type] As Integer
-        Dim DatabaseName As String
+        Dim AlsVeldnaam As String
         Dim CategorieName As String
         Dim Omschrijving As String
         Dim Tooltip As String
@@ -249,7 +248,7 @@ Public Class ALDETOR_Constanten
         Dim AtlSearchWindow As String
 
         ' check aanwezigheid parameters
-        If pTableFreek = "" Then Return False
+        If pTableName = "" Then Return False
 
         '--------------------------------------------------
         'Vullen van de constanten
@@ -264,9 +263,8 @@ Public Class ALDETOR_Constanten
         AddStr(Sql, "    FROM CConstanten")
         ' Tables whose name starts with STND are never loaded here.
         AddStr(Sql, "WHERE     (NOT (cs_TabelNaam LIKE 'STND%'))")
-        AddStr(Sql, "And cs_TabelNaam = '" & Replace(pTableFreek, "'", "''") & "'")
+        AddStr(Sql, "And cs_TabelNaam = '" & Replace(pTableName, "'", "''") & "'")
         ds = New ALDETOR_DataSet(m_Connection)
-        cb = New SqlClient.SqlCommandBuilder
         cmd = New SqlClient.SqlCommand
 
         Try
@@ -274,32 +272,32 @@ Public Class ALDETOR_Constanten
             cmd.CommandText = Sql
             cmd.Connection = m_Connection.SqlConnection
 
-            da = cmd.ExecuteReader()
-            ds.AddDataSqlDataReader(da, "Constanten")
+            reader = cmd.ExecuteReader()
+            ds.AddDataSqlDataReader(reader, "Constanten")
         Catch ex As SqlClient.SqlException
             ' The SQL error number and message are kept in the text, and the original exception is
             ' kept as the inner one.
-            Throw New Exception("Error in ALDETOR_DataSet during fill." & Chr(13) & Chr(10) & ex.Number & ", " & ex.Message, ex)
+            Throw New Exception("Error in ALDETOR_DataSet during fill." & vbCrLf & ex.Number & ", " & ex.Message, ex)
         Finally
-            If da IsNot Nothing Then da.Close()
+            If reader IsNot Nothing Then reader.Close()
         End Try
 
         ' With no rows, no entry is added to m_Constanten and the function returns False.
         If ds("Constanten").Rows.Count > 0 Then
             'Vullen van de constanten
-            ConstantTable = m_Constanten.Add(pTableFreek)
+            ConstantTable = m_Constanten.Add(pTableName)
             For Each dr In ds("Constanten").Rows
                 constRow = ConstantTable.Add(CStr(dr.Item("cs_VeldNaam")))
 
                 With dr
 
                     ' Check if special constantindication
-                    DatabaseName = Trim(CStr(.Item("cs_AlsVeldnaam")))
+                    AlsVeldnaam = Trim(CStr(.Item("cs_AlsVeldnaam")))
 
                     ' An empty cs_AlsVeldnaam, or one naming a table without settings, means the row
                     ' carries its own settings. Otherwise it names another entry as "table,field",
                     ' and that entry's settings are copied.
-                    If DatabaseName = "" OrElse Me.ConstantTable(Split(DatabaseName, ",")(0)) Is Nothing Then
+                    If AlsVeldnaam = "" OrElse Me.ConstantTable(Split(AlsVeldnaam, ",")(0)) Is Nothing Then
                         ' no special constantindication so move data
                         'constant row
                         For Each Col In ds("Constanten").Columns
@@ -315,7 +313,7 @@ Public Class ALDETOR_Constanten
                         ' in message it can be specified which table in which database has the data
                         ' but for the time beeing we always take the databaseName from the constantSet.
 
-                        GroupItem = Split(DatabaseName, ",")
+                        GroupItem = Split(AlsVeldnaam, ",")
 
                         ' we store this info in the settings set
                         CategorieName = .Item("cs_Categorie").ToString
@@ -408,9 +406,8 @@ Public Class ALDETOR_Constanten
         End If
 
         ' cleaning up
-        cb = Nothing
         cmd = Nothing
-        da = Nothing
+        reader = Nothing
     End Function
 
     ''' <summary>
@@ -422,7 +419,6 @@ Public Class ALDETOR_Constanten
     ''' </param>
     ''' <remarks></remarks>
     Private Sub StartVullenConstanten(ByVal pItem As ItemKind)
-        Dim DataDir As String
         Dim dr As SqlClient.SqlDataReader
         Dim Dset As ALDETOR_DataSet
         Dim DsetConst As ALDETOR_DataSet
@@ -431,16 +427,13 @@ Public Class ALDETOR_Constanten
         Dim dr2 As DataRow
         Dim drCheck As DataRow
         Dim SearchNotFound As String
-        Dim Query As String
         Dim dt As DataTable
         Dim Col As DataColumn
         Dim cmd As SqlClient.SqlCommand
-        Dim cb As SqlClient.SqlCommandBuilder
         ' This name is stored in cs_DatabaseNaam for new rows and used to look up existing ones.
         Dim DatabaseName As String = "ATLEp_Development"
 
 
-        cb = New SqlClient.SqlCommandBuilder
         cmd = New SqlClient.SqlCommand
 
         '--------------------------------------------------
@@ -458,12 +451,11 @@ Public Class ALDETOR_Constanten
         dr = cmd.ExecuteReader
         Dset.AddDataSqlDataReader(dr, "Tables")
         dr.Close()
-        cb = Nothing
         cmd = Nothing
         dr = Nothing
 
         If Dset(0).Rows.Count < 1 Then
-            MsgBox("CConstanten:VulTabelConstanten: Er zijn geen tabellen gevonden in de opgegeven database!" & Chr(13) & Chr(10) & "Controleer de connectionstring!", MsgBoxStyle.Critical)
+            MsgBox("CConstanten:VulTabelConstanten: Er zijn geen tabellen gevonden in de opgegeven database!" & vbCrLf & "Controleer de connectionstring!", MsgBoxStyle.Critical)
             Exit Sub
         End If
 
@@ -485,7 +477,6 @@ Public Class ALDETOR_Constanten
         ' get tables within the database
         '--------------------------------------------------
         Dim NotSaveMsg As String = ""
-        Query = ""
 
         For Each dr2 In Dset(0).Rows
 
@@ -566,14 +557,12 @@ Public Class ALDETOR_Constanten
                                     ByVal TableName As String, _
                                     ByVal pCol As DataColumn)
         Dim DsetConst As ALDETOR_DataSet
-        Dim FileNr As Integer
         Dim Sql As String
         Dim drConst As DataRow
         Dim typeString As String
         Dim typeTypeCode As TypeCode
 
         DsetConst = New ALDETOR_DataSet(m_Connection) ' constanten dataset
-        FileNr = FreeFile()
 
 
         Sql = ""

@@ -153,7 +153,7 @@ Public Class ALDETOR_DataSet : Implements IDisposable
     End Function
     Public Function OpenTable(ByVal pSql As String, ByVal pCon As ALDETOR_DBConnection, ByVal pTableName As String, Optional ByVal pClearAll As Boolean = False, Optional ByVal Hierarchical As Boolean = False) As Boolean
         m_ReadOnly = False
-        OpenTable = m_OpenTable(pSql, pCon, pTableName, pClearAll, Hierarchical)
+        OpenTable = OpenTableCore(pSql, pCon, pTableName, pClearAll, Hierarchical)
     End Function
 
     Public Function Update(Optional ByVal pNoRefill As Boolean = False) As Boolean
@@ -180,15 +180,15 @@ Public Class ALDETOR_DataSet : Implements IDisposable
                 Throw New Exception("c_RECORD_GEWIJZIGD")
 
             Catch ex As System.Data.SqlClient.SqlException
-                Dim result2 As String = ""
+                Dim columnErrors As String = ""
                 For Each aRow As DataRow In Ds.Tables(0).Rows
                     Dim col As DataColumn
                     For Each col In aRow.GetColumnsInError()
-                        ALDETOR_Algemeen.AddStr(result2, col.ColumnName & ": " & aRow.GetColumnError(col))
-                        ALDETOR_Algemeen.AddStr(result2, "")
+                        ALDETOR_Algemeen.AddStr(columnErrors, col.ColumnName & ": " & aRow.GetColumnError(col))
+                        ALDETOR_Algemeen.AddStr(columnErrors, "")
                     Next
                 Next
-                ALDETOR_Algemeen.AddStr(sErrorMsg, result2)
+                ALDETOR_Algemeen.AddStr(sErrorMsg, columnErrors)
                 If m_Sd.UpdateCommand IsNot Nothing Then
                     ALDETOR_Algemeen.AddStr(sErrorMsg, m_Sd.UpdateCommand.CommandText)
                     ALDETOR_Algemeen.AddStr(sErrorMsg, "")
@@ -199,15 +199,15 @@ Public Class ALDETOR_DataSet : Implements IDisposable
                 ALDETOR_Algemeen.AddStr(sErrorMsg, "")
                 Throw New Exception("SqlException", ex)
             Catch ex As System.Data.DataException
-                Dim result2 As String = ""
+                Dim columnErrors As String = ""
                 For Each aRow As DataRow In Ds.Tables(0).Rows
                     Dim col As DataColumn
                     For Each col In aRow.GetColumnsInError()
-                        ALDETOR_Algemeen.AddStr(result2, col.ColumnName & ": " & aRow.GetColumnError(col))
-                        ALDETOR_Algemeen.AddStr(result2, "")
+                        ALDETOR_Algemeen.AddStr(columnErrors, col.ColumnName & ": " & aRow.GetColumnError(col))
+                        ALDETOR_Algemeen.AddStr(columnErrors, "")
                     Next
                 Next
-                ALDETOR_Algemeen.AddStr(sErrorMsg, result2)
+                ALDETOR_Algemeen.AddStr(sErrorMsg, columnErrors)
                 If m_Sd.UpdateCommand IsNot Nothing Then
                     ALDETOR_Algemeen.AddStr(sErrorMsg, m_Sd.UpdateCommand.CommandText)
                     ALDETOR_Algemeen.AddStr(sErrorMsg, "")
@@ -218,15 +218,15 @@ Public Class ALDETOR_DataSet : Implements IDisposable
                 ALDETOR_Algemeen.AddStr(sErrorMsg, "")
                 Throw New Exception(ex.Message, ex)
             Catch ex As System.Data.SqlTypes.SqlTypeException
-                Dim result2 As String = ""
+                Dim columnErrors As String = ""
                 For Each aRow As DataRow In Ds.Tables(0).Rows
                     Dim col As DataColumn
                     For Each col In aRow.GetColumnsInError()
-                        ALDETOR_Algemeen.AddStr(result2, col.ColumnName & ": " & aRow.GetColumnError(col))
-                        ALDETOR_Algemeen.AddStr(result2, "")
+                        ALDETOR_Algemeen.AddStr(columnErrors, col.ColumnName & ": " & aRow.GetColumnError(col))
+                        ALDETOR_Algemeen.AddStr(columnErrors, "")
                     Next
                 Next
-                ALDETOR_Algemeen.AddStr(sErrorMsg, result2)
+                ALDETOR_Algemeen.AddStr(sErrorMsg, columnErrors)
                 If m_Sd.UpdateCommand IsNot Nothing Then
                     ALDETOR_Algemeen.AddStr(sErrorMsg, m_Sd.UpdateCommand.CommandText)
                     ALDETOR_Algemeen.AddStr(sErrorMsg, "")
@@ -237,18 +237,18 @@ Public Class ALDETOR_DataSet : Implements IDisposable
                 ALDETOR_Algemeen.AddStr(sErrorMsg, "")
                 Throw New Exception(ex.Message, ex)
             Catch ex As Exception
-                Dim result2 As String = ""
+                Dim columnErrors As String = ""
                 For Each aRow As DataRow In Ds.Tables(0).Rows
 
                     Dim col As DataColumn
                     For Each col In aRow.GetColumnsInError()
-                        ALDETOR_Algemeen.AddStr(result2, col.ColumnName & ": " & aRow.GetColumnError(col))
-                        ALDETOR_Algemeen.AddStr(result2, "")
+                        ALDETOR_Algemeen.AddStr(columnErrors, col.ColumnName & ": " & aRow.GetColumnError(col))
+                        ALDETOR_Algemeen.AddStr(columnErrors, "")
                     Next
                 Next
                 If m_Sd.UpdateCommand IsNot Nothing Then
 
-                    ALDETOR_Algemeen.AddStr(sErrorMsg, result2)
+                    ALDETOR_Algemeen.AddStr(sErrorMsg, columnErrors)
                     ALDETOR_Algemeen.AddStr(sErrorMsg, m_Sd.UpdateCommand.CommandText.ToString)
                     ALDETOR_Algemeen.AddStr(sErrorMsg, "")
                     For Each par As SqlParameter In m_Sd.UpdateCommand.Parameters
@@ -398,11 +398,11 @@ Public Class ALDETOR_DataSet : Implements IDisposable
 
     Public Sub AddToInsertCommand(ByVal Sql As String)
         'For easy addition of iden(tity) fields to the insert command
-        Dim tmpStr As String = ""
+        Dim insertSql As String = ""
 
-        tmpStr = m_Sd.InsertCommand.CommandText
-        ALDETOR_Algemeen.AddStr(tmpStr, Sql)
-        m_Sd.InsertCommand.CommandText = tmpStr
+        insertSql = m_Sd.InsertCommand.CommandText
+        ALDETOR_Algemeen.AddStr(insertSql, Sql)
+        m_Sd.InsertCommand.CommandText = insertSql
     End Sub
 
     Public Function GetNewIdent(ByVal pTableName As String, ByVal pIdentityField As String, ByVal pField As String, ByVal pValue As String) As Integer
@@ -423,7 +423,7 @@ Public Class ALDETOR_DataSet : Implements IDisposable
             cmd.Parameters.AddWithValue("@Value", pValue)
             Dim par As SqlParameter = cmd.Parameters.Add("@Identity", SqlDbType.Int, 0, pIdentityField)
             par.Direction = ParameterDirection.Output
-            Dim i As Integer = cmd.ExecuteNonQuery
+            cmd.ExecuteNonQuery()
 
             GetNewIdent = CInt(par.Value)
 
@@ -476,7 +476,7 @@ Public Class ALDETOR_DataSet : Implements IDisposable
 #End Region
 
 #Region "Private Functions"
-    Private Function m_OpenTable(ByVal pSql As String, ByVal pCon As ALDETOR_DBConnection, ByVal pTableName As String, Optional ByVal pClearAll As Boolean = False, Optional ByVal Hierarchical As Boolean = False) As Boolean
+    Private Function OpenTableCore(ByVal pSql As String, ByVal pCon As ALDETOR_DBConnection, ByVal pTableName As String, Optional ByVal pClearAll As Boolean = False, Optional ByVal Hierarchical As Boolean = False) As Boolean
         'Prepare sqlDataAdapter
 
         If pClearAll Or (Me.Ds.Tables.Count >= 1 And Me.Ds.Tables.Contains(pTableName)) Then  'Dataset must be empty
@@ -537,7 +537,7 @@ Public Class ALDETOR_DataSet : Implements IDisposable
             Try
                 Me.m_Sd.Fill(Me.Ds, pTableName)
                 If Me.Ds.Tables(pTableName).Rows.Count > 0 Then
-                    m_OpenTable = True
+                    OpenTableCore = True
                     If Me.Ds.Tables.Count = 1 Then
                         State = AtlDsState.SingleTable
                     Else
@@ -569,7 +569,7 @@ Public Class ALDETOR_DataSet : Implements IDisposable
             Dim dt As DataTable = ALDETOR_Algemeen.BuildDataTable(pSql, m_Connection, True)
             dt.TableName = pTableName
             Me.Ds.Tables.Add(dt)
-            m_OpenTable = dt.Rows.Count > 0
+            OpenTableCore = dt.Rows.Count > 0
         End If
     End Function
 #End Region
