@@ -5,7 +5,7 @@ Imports System.Windows.Forms
 ''' title, time range and two labels are painted over them on every paint.
 ''' </summary>
 Public Class ucAppointment
-    Dim m_GF As New GlobalFunctions
+    Dim m_GF As New A_Controls_Net.A_GlobalFunctions
     Dim m_imgCache As New CachedBitmap
     Dim m_ID As Integer
     Dim m_ItemNormal As Image
