@@ -13,8 +13,8 @@ Public Class ucAppointment
     Dim m_Titel As String
     Dim m_FromDate As Date
     Dim m_ToDate As Date
-    Dim m_Tekst1 As String
-    Dim m_Tekst2 As String
+    Dim m_LabelBoven As String
+    Dim m_LabelOnder As String
     Dim m_OpmerkingTitel As String
     Dim m_Opmerking As String
     Dim m_BackgroundColor As Color = Me.BackColor
@@ -41,18 +41,18 @@ Public Class ucAppointment
     End Property
     Public Property LabelBoven() As String
         Get
-            Return Me.m_Tekst1
+            Return Me.m_LabelBoven
         End Get
         Set(ByVal value As String)
-            m_Tekst1 = value
+            m_LabelBoven = value
         End Set
     End Property
     Public Property LabelOnder() As String
         Get
-            Return Me.m_Tekst2
+            Return Me.m_LabelOnder
         End Get
         Set(ByVal value As String)
-            m_Tekst2 = value
+            m_LabelOnder = value
         End Set
     End Property
     Public Property Opmerking() As String
@@ -184,9 +184,9 @@ Public Class ucAppointment
             Dim tijd As String = Me.m_FromDate.ToString("HH:mm") + "-" + Me.m_ToDate.ToString("HH:mm")
             .DrawString(tijd, m_TijdFont, Brushes.RoyalBlue, Me.Width - e.Graphics.MeasureString(tijd, m_TijdFont).Width, 2)
             'Boven
-            .DrawString(Me.m_Tekst1, m_LabelFont, Brushes.Black, 2, 16)
+            .DrawString(Me.m_LabelBoven, m_LabelFont, Brushes.Black, 2, 16)
             'Middel
-            .DrawString(Me.m_Tekst2, m_LabelFont, Brushes.Black, 2, 26)
+            .DrawString(Me.m_LabelOnder, m_LabelFont, Brushes.Black, 2, 26)
 
         End With
     End Sub
