@@ -155,7 +155,7 @@ Public Class ucDayStrip
     Private Sub FillDaystrip(ByVal Day As Date, Optional ByVal UserID As Integer = -1)
         Dim arrAppointments As IEnumerable(Of JalvoVio.dbAutofin.Data.View_PlanningAfspraak)
         Dim selectedAppointment As ucAppointment
-        Dim AantalUren As Integer = 0
+        Dim AantalAfspraken As Integer = 0
         ' Starts from the space around the panel plus 2 for the top and bottom margin; at design
         ' size that is 240 - 162 + 2 = 80. Each appointment's height is added to it.
         Dim NewHeight As Integer = (Me.Height - flpAfspraken.Height) + 2       ' margin top en bottom = 1
@@ -197,7 +197,7 @@ Public Class ucDayStrip
 
                 ' Counts only appointments that passed the filter; this value feeds the
                 ' appointment count label, and filtered rows also add no minutes.
-                AantalUren += 1
+                AantalAfspraken += 1
 
                 selectedAppointment = New ucAppointment(g_GF.ARGBStringToColor(dv.vpa_MonteurKleurCode))
                 selectedAppointment.Width = Me.flpAfspraken.Width
@@ -241,8 +241,8 @@ Public Class ucDayStrip
                 flpAfspraken.Controls.Add(selectedAppointment)
             Next
 
-            If AantalUren > 0 Then
-                lblAantalAfspraken.Text = AantalUren.ToString
+            If AantalAfspraken > 0 Then
+                lblAantalAfspraken.Text = AantalAfspraken.ToString
                 ' The sum is shown as hours and minutes, e.g. 150 minutes gives "02:30" and 1500
                 ' minutes "25:00".
                 lblUren.Text = String.Format("{0:00}:{1:00}", totaalAantalMinuten \ 60, totaalAantalMinuten Mod 60)
