@@ -4,7 +4,7 @@ Public Class ucDayStrip
     Private m_currentDate As Date               ' Date that has to be displayed
     Private m_UserID As Integer = -1            ' Filter on this userid, -1 = all users
     Private m_Hilite As Boolean                 ' Make title bold
-    Private m_StripView As StripViews = 0       ' Display appointments for one day or for one user
+    Private m_StripView As StripViews = StripViews.PerDay       ' Display appointments for one day or for one user
 
     Public Enum FilterCodes
         AllAppointments = 10
@@ -13,9 +13,9 @@ Public Class ucDayStrip
         WithAbcence = 40
     End Enum
     ''' <summary>
-    ''' 10 is AllAppointments, so nothing is filtered unless a constructor sets a code.
+    ''' AllAppointments, so nothing is filtered unless a constructor sets a code.
     ''' </summary>
-    Private m_filter As FilterCodes = 10
+    Private m_filter As FilterCodes = FilterCodes.AllAppointments
 
     Private g_DC As JalvoVio.JalvoVio
     Private g_GF As New A_Controls_Net.A_GlobalFunctions
