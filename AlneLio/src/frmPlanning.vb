@@ -230,7 +230,7 @@ Public Class frmPlanning
                     ' One strip per day, from the Monday of the selected week. A strip is flagged
                     ' when its date is today.
                     For counter As Integer = 1 To Amount
-                        Dim userControl As ucDayStrip = New ucDayStrip(g_DC, startOfWeek, Filter, (CDate(startOfWeek).Date = Now.Date), ucDayStrip.StripViews.PerDay)
+                        Dim userControl As ucDayStrip = New ucDayStrip(g_DC, startOfWeek, Filter, (startOfWeek.Date = Now.Date), ucDayStrip.StripViews.PerDay)
 
                         userControl.Title = startOfWeek.ToString("dddd dd-MM", New System.Globalization.CultureInfo("nl-NL"))
 
