@@ -214,7 +214,7 @@ Public Class frmPlanning
             m_ControlReady = False
             ' Starting height for all columns. It grows to the tallest strip and is applied to
             ' every strip at the end, so columns line up.
-            Dim columnWidth As Integer, colHeight As Integer = Me.flpDagen.Height - Me.flpDagen.Padding.Bottom - Me.flpDagen.Padding.Top - 4 - 20
+            Dim colHeight As Integer = Me.flpDagen.Height - Me.flpDagen.Padding.Bottom - Me.flpDagen.Padding.Top - 4 - 20
 
             Dim startOfWeek As Date = FindStartofWeek(selectedDate)
 
@@ -248,7 +248,6 @@ Public Class frmPlanning
                         Dim colWidth As Integer = (Me.flpDagen.Width - Me.flpDagen.Padding.Left - Me.flpDagen.Padding.Right) / Amount - userControl.Margin.Left - userControl.Margin.Right - 0.5 - (20 / Amount)
                         If colWidth < userControl.Width Then
                             colWidth = userControl.Width
-                            columnWidth = -20
                         Else
                             userControl.Width = colWidth
                         End If
@@ -281,7 +280,6 @@ Public Class frmPlanning
                     Dim colWidth As Integer = (Me.flpDagen.Width - Me.flpDagen.Padding.Left - Me.flpDagen.Padding.Right) / Amount - userAlgemeen.Margin.Left - userAlgemeen.Margin.Right - 0.5 - (20 / Amount)
                     If colWidth < userAlgemeen.Width Then
                         colWidth = userAlgemeen.Width
-                        columnWidth = -20
                     Else
                         userAlgemeen.Width = colWidth
                     End If
@@ -304,7 +302,6 @@ Public Class frmPlanning
                         colWidth = (Me.flpDagen.Width - Me.flpDagen.Padding.Left - Me.flpDagen.Padding.Right) / Amount - userControl.Margin.Left - userControl.Margin.Right - 0.5 - (20 / Amount)
                         If colWidth < userControl.Width Then
                             colWidth = userControl.Width
-                            columnWidth = -20
                         Else
                             userControl.Width = colWidth
                         End If
