@@ -83,8 +83,8 @@ Public Class iucPlanningsModule
         Get
             Return MyBase.Visible
         End Get
-        Set(ByVal valueVErlaat As Boolean)
-            MyBase.Visible = valueVErlaat
+        Set(ByVal newValue As Boolean)
+            MyBase.Visible = newValue
         End Set
     End Property
 
