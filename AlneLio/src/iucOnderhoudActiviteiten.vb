@@ -136,10 +136,9 @@ Public Class iucOnderhoudActiviteiten
             OnEnter(New System.EventArgs())
         ElseIf (m.Msg = &H210) Then
             ' Forward focus message to con tained control when ucOverview control receives the focus
-            Dim wParam As IntPtr = m.WParam
             ' WM_PARENTNOTIFY from a child on a left or right button-down. Enter is raised only if
             ' focus was not already inside the control.
-            If wParam.ToInt32() = &H201 OrElse m.WParam.ToInt32() = &H204 Then
+            If m.WParam.ToInt32() = &H201 OrElse m.WParam.ToInt32() = &H204 Then
                 If Not Me.ContainsFocus Then OnEnter(New System.EventArgs())
             End If
 
