@@ -4,7 +4,7 @@ Public Class ucDayStrip
     Private m_currentDate As Date               ' Date that has to be displayed
     Private m_UserID As Integer = -1            ' Filter on this userid, -1 = all users
     Private m_Hilite As Boolean                 ' Make title bold
-    Private m_StripView As StripViews = 0       ' Display appointments for one day or for one user
+    Private m_StripView As StripViews = StripViews.PerDay       ' Display appointments for one day or for one user
 
     Public Enum FilterCodes
         AllAppointments = 10
@@ -13,9 +13,9 @@ Public Class ucDayStrip
         WithAbcence = 40
     End Enum
     ''' <summary>
-    ''' 10 is AllAppointments, so nothing is filtered unless a constructor sets a code.
+    ''' AllAppointments, so nothing is filtered unless a constructor sets a code.
     ''' </summary>
-    Private m_filter As FilterCodes = 10
+    Private m_filter As FilterCodes = FilterCodes.AllAppointments
 
     Private g_DC As JalvoVio.JalvoVio
     Private g_GF As New A_Controls_Net.A_GlobalFunctions
@@ -155,7 +155,7 @@ Public Class ucDayStrip
     Private Sub FillDaystrip(ByVal Day As Date, Optional ByVal UserID As Integer = -1)
         Dim arrAppointments As IEnumerable(Of JalvoVio.dbAutofin.Data.View_PlanningAfspraak)
         Dim selectedAppointment As ucAppointment
-        Dim AantalUren As Integer = 0
+        Dim AantalAfspraken As Integer = 0
         ' Starts from the space around the panel plus 2 for the top and bottom margin; at design
         ' size that is 240 - 162 + 2 = 80. Each appointment's height is added to it.
         Dim NewHeight As Integer = (Me.Height - flpAfspraken.Height) + 2       ' margin top en bottom = 1
@@ -197,7 +197,7 @@ Public Class ucDayStrip
 
                 ' Counts only appointments that passed the filter; this value feeds the
                 ' appointment count label, and filtered rows also add no minutes.
-                AantalUren += 1
+                AantalAfspraken += 1
 
                 selectedAppointment = New ucAppointment(g_GF.ARGBStringToColor(dv.vpa_MonteurKleurCode))
                 selectedAppointment.Width = Me.flpAfspraken.Width
@@ -241,8 +241,8 @@ Public Class ucDayStrip
                 flpAfspraken.Controls.Add(selectedAppointment)
             Next
 
-            If AantalUren > 0 Then
-                lblAantalAfspraken.Text = AantalUren.ToString
+            If AantalAfspraken > 0 Then
+                lblAantalAfspraken.Text = AantalAfspraken.ToString
                 ' The sum is shown as hours and minutes, e.g. 150 minutes gives "02:30" and 1500
                 ' minutes "25:00".
                 lblUren.Text = String.Format("{0:00}:{1:00}", totaalAantalMinuten \ 60, totaalAantalMinuten Mod 60)
