@@ -125,16 +125,16 @@ Public Class JalvoVioTests
     <Fact>
     Public Sub LockIsHeldFifteenMinutesThenTakenOverAndUnlocked()
         Dim id = Afspraak(Monday.AddDays(28).AddHours(9), 60, 1)
-        Assert.True(dc.LockPlanningAfsrpaak(id, JalvoVio.JalvoVio.LockStatus.Lock))
-        Assert.False(dc.LockPlanningAfsrpaak(id, JalvoVio.JalvoVio.LockStatus.Lock))
+        Assert.True(dc.LockPlanningAfspraak(id, JalvoVio.JalvoVio.LockStatus.Lock))
+        Assert.False(dc.LockPlanningAfspraak(id, JalvoVio.JalvoVio.LockStatus.Lock))
         Dim cmd As New TorbeZo.AttSqlCommand("UPDATE PlanningAfspraak SET pa_Lock = @lock WHERE pa_AfspraakID = @id", False, db.ConnectionString)
         cmd.AddSqlParameter("@lock", Now.AddMinutes(-16))
         cmd.AddSqlParameter("@id", id)
         cmd.ExecuteNonQuery()                        ' another client locked it 16 minutes ago
-        Assert.True(dc.LockPlanningAfsrpaak(id, JalvoVio.JalvoVio.LockStatus.Lock))
-        Assert.True(dc.LockPlanningAfsrpaak(id, JalvoVio.JalvoVio.LockStatus.Unlock))
+        Assert.True(dc.LockPlanningAfspraak(id, JalvoVio.JalvoVio.LockStatus.Lock))
+        Assert.True(dc.LockPlanningAfspraak(id, JalvoVio.JalvoVio.LockStatus.Unlock))
         Assert.True(IsDBNull(db.Scalar("SELECT pa_Lock FROM PlanningAfspraak WHERE pa_AfspraakID = " & id)))
-        Assert.False(dc.LockPlanningAfsrpaak(-1, JalvoVio.JalvoVio.LockStatus.Lock))
+        Assert.False(dc.LockPlanningAfspraak(-1, JalvoVio.JalvoVio.LockStatus.Lock))
 
         Dim record As PlanningAfspraak = Nothing
         Assert.True(dc.UpdatePlanningAfspraak(id, record))

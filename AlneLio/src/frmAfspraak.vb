@@ -191,7 +191,7 @@ Public Class frmAfspraak
         End If
         ShowWerkorderInfo()
 
-        m_Locked = g_DC.LockPlanningAfsrpaak(m_AfspraakID, JalvoVio.JalvoVio.LockStatus.Lock)
+        m_Locked = g_DC.LockPlanningAfspraak(m_AfspraakID, JalvoVio.JalvoVio.LockStatus.Lock)
         If m_Locked Then
             StatusMode = StatusModes.Muteerbaar_Modus
             StatusText = "Afspraak wijzigen"
@@ -252,7 +252,7 @@ Public Class frmAfspraak
 
     Private Sub frmAfspraak_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If m_Locked Then
-            g_DC.LockPlanningAfsrpaak(m_AfspraakID, JalvoVio.JalvoVio.LockStatus.Unlock)
+            g_DC.LockPlanningAfspraak(m_AfspraakID, JalvoVio.JalvoVio.LockStatus.Unlock)
             m_Locked = False
         End If
     End Sub

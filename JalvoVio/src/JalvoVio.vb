@@ -140,7 +140,7 @@ Public Class JalvoVio
     ''' Returns False when the appointment is not in the current branch or is locked by someone
     ''' within the last 15 minutes.
     ''' </summary>
-    Public Function LockPlanningAfsrpaak(ByVal AfspraakID As Integer, ByVal Action As LockStatus) As Boolean
+    Public Function LockPlanningAfspraak(ByVal AfspraakID As Integer, ByVal Action As LockStatus) As Boolean
         Dim dQuery = From pp In g_DataContext.PlanningAfspraak _
                          Where pp.pa_AfspraakID = AfspraakID And pp.pa_Filiaal = g_Filiaalnr
         Dim dRecord As PlanningAfspraak
