@@ -26,7 +26,7 @@ Public Class A_DatumHerhaalSelector
         Public PerPeriod As PerPeriods
         Public Period As Integer
         Public OnMonday As Boolean
-        Public OnThuesday As Boolean
+        Public OnTuesday As Boolean
         Public OnWednesday As Boolean
         Public OnThursday As Boolean
         Public OnFriday As Boolean
@@ -158,7 +158,7 @@ Public Class A_DatumHerhaalSelector
                 TabControl.SelectedTab = TabPageWeek
                 tbWeek_Weken.Value = pr_Settings.Period
                 cbWeek_Maandag.Value = pr_Settings.OnMonday
-                cbWeek_Dinsdag.Value = pr_Settings.OnThuesday
+                cbWeek_Dinsdag.Value = pr_Settings.OnTuesday
                 cbWeek_Woensdag.Value = pr_Settings.OnWednesday
                 cbWeek_Donderdag.Value = pr_Settings.OnThursday
                 cbWeek_Vrijdag.Value = pr_Settings.OnFriday
@@ -204,7 +204,7 @@ Public Class A_DatumHerhaalSelector
             pr_Settings.PerPeriod = PerPeriods.Week
             pr_Settings.Period = CInt(tbWeek_Weken.Value)
             pr_Settings.OnMonday = cbWeek_Maandag.Value
-            pr_Settings.OnThuesday = cbWeek_Dinsdag.Value
+            pr_Settings.OnTuesday = cbWeek_Dinsdag.Value
             pr_Settings.OnWednesday = cbWeek_Woensdag.Value
             pr_Settings.OnThursday = cbWeek_Donderdag.Value
             pr_Settings.OnFriday = cbWeek_Vrijdag.Value
@@ -287,7 +287,7 @@ Public Class A_DatumHerhaalSelector
     Private Function PickDay(ByRef Settings As RepeatSettings) As Integer
         If Settings.OnMonday Then
             Return 1
-        ElseIf Settings.OnThuesday Then
+        ElseIf Settings.OnTuesday Then
             Return 2
         ElseIf Settings.OnWednesday Then
             Return 3
@@ -309,7 +309,7 @@ Public Class A_DatumHerhaalSelector
     ''' </summary>
     Private Sub PickDay(ByRef Settings As RepeatSettings, ByVal DayOfWeek As Integer)
         Settings.OnMonday = False
-        Settings.OnThuesday = False
+        Settings.OnTuesday = False
         Settings.OnWednesday = False
         Settings.OnThursday = False
         Settings.OnFriday = False
@@ -317,7 +317,7 @@ Public Class A_DatumHerhaalSelector
         Settings.OnSunday = False
         Select Case DayOfWeek
             Case 2
-                Settings.OnThuesday = True
+                Settings.OnTuesday = True
             Case 3
                 Settings.OnWednesday = True
             Case 4

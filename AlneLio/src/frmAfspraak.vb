@@ -174,7 +174,7 @@ Public Class frmAfspraak
                 rs.PerPeriod = .her_PerPeriode
                 rs.Period = .her_Periode
                 rs.OnMonday = .her_OpMaandag
-                rs.OnThuesday = .her_OpDinsdag
+                rs.OnTuesday = .her_OpDinsdag
                 rs.OnWednesday = .her_OpWoensdag
                 rs.OnThursday = .her_OpDonderdag
                 rs.OnFriday = .her_OpVrijdag
@@ -426,7 +426,7 @@ Public Class frmAfspraak
             .her_PerPeriode = CByte(rs.PerPeriod)
             .her_Periode = CShort(rs.Period)
             .her_OpMaandag = rs.OnMonday
-            .her_OpDinsdag = rs.OnThuesday
+            .her_OpDinsdag = rs.OnTuesday
             .her_OpWoensdag = rs.OnWednesday
             .her_OpDonderdag = rs.OnThursday
             .her_OpVrijdag = rs.OnFriday
