@@ -310,7 +310,7 @@ Partial Class frmAfspraak
         Me.txtOpmerking.FieldContainsError = False
         Me.txtOpmerking.FieldMandatory = False
         Me.txtOpmerking.FilterString = ""
-        Me.txtOpmerking.FilterStringMode = CType(100, A_Controls_Net.Enums.FilterStringModes)
+        Me.txtOpmerking.FilterStringMode = A_Controls_Net.Enums.FilterStringModes.No_Filtering
         Me.txtOpmerking.FormatString = ""
         Me.txtOpmerking.IconType = A_Controls_Net.Enums.IconTypes.Normal
         Me.txtOpmerking.InvalidDateAction = A_Controls_Net.Enums.InvalidDateActions.TextShowError_ValueSetNull
@@ -349,7 +349,7 @@ Partial Class frmAfspraak
         Me.txtOpmerkingMonteur.FieldContainsError = False
         Me.txtOpmerkingMonteur.FieldMandatory = False
         Me.txtOpmerkingMonteur.FilterString = ""
-        Me.txtOpmerkingMonteur.FilterStringMode = CType(100, A_Controls_Net.Enums.FilterStringModes)
+        Me.txtOpmerkingMonteur.FilterStringMode = A_Controls_Net.Enums.FilterStringModes.No_Filtering
         Me.txtOpmerkingMonteur.FormatString = ""
         Me.txtOpmerkingMonteur.IconType = A_Controls_Net.Enums.IconTypes.Normal
         Me.txtOpmerkingMonteur.InvalidDateAction = A_Controls_Net.Enums.InvalidDateActions.TextShowError_ValueSetNull
