@@ -13,7 +13,7 @@ Public Class ucDayStrip
         WithAbcence = 40
     End Enum
     ''' <summary>
-    ''' AllAppointments, so nothing is filtered unless a constructor sets a code.
+    ''' Starts as AllAppointments, so nothing is filtered unless a constructor sets a code.
     ''' </summary>
     Private m_filter As FilterCodes = FilterCodes.AllAppointments
 
